@@ -1,0 +1,274 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmGAFSearch
+    Inherits BaseForm
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim DefaultFocusIndicatorRenderer1 As FarPoint.Win.Spread.DefaultFocusIndicatorRenderer = New FarPoint.Win.Spread.DefaultFocusIndicatorRenderer
+        Dim DefaultScrollBarRenderer1 As FarPoint.Win.Spread.DefaultScrollBarRenderer = New FarPoint.Win.Spread.DefaultScrollBarRenderer
+        Dim DefaultScrollBarRenderer2 As FarPoint.Win.Spread.DefaultScrollBarRenderer = New FarPoint.Win.Spread.DefaultScrollBarRenderer
+        Dim CultureInfo1 As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("ja-JP", False)
+        Dim TextCellType1 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
+        Dim TextCellType2 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
+        Dim TextCellType3 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
+        Dim TextCellType4 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
+        Dim TextCellType5 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
+        Dim TextCellType6 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
+        Dim TextCellType7 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
+        Dim TextCellType8 As FarPoint.Win.Spread.CellType.TextCellType = New FarPoint.Win.Spread.CellType.TextCellType
+        Dim DefaultScrollBarRenderer4 As FarPoint.Win.Spread.DefaultScrollBarRenderer = New FarPoint.Win.Spread.DefaultScrollBarRenderer
+        Dim DefaultScrollBarRenderer5 As FarPoint.Win.Spread.DefaultScrollBarRenderer = New FarPoint.Win.Spread.DefaultScrollBarRenderer
+        Me.btnOk = New System.Windows.Forms.Button
+        Me.BtnCancel = New System.Windows.Forms.Button
+        Me.spdGAF = New FarPoint.Win.Spread.FpSpread
+        Me.spdGAF_Sheet1 = New FarPoint.Win.Spread.SheetView
+        Me.Button3 = New System.Windows.Forms.Button
+        Me.FpSpread5 = New FarPoint.Win.Spread.FpSpread
+        CType(Me.spdGAF, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.spdGAF_Sheet1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.FpSpread5, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'btnOk
+        '
+        Me.btnOk.Location = New System.Drawing.Point(697, 587)
+        Me.btnOk.Name = "btnOk"
+        Me.btnOk.Size = New System.Drawing.Size(89, 39)
+        Me.btnOk.TabIndex = 4
+        Me.btnOk.Text = "ＯＫ"
+        Me.btnOk.UseVisualStyleBackColor = True
+        '
+        'BtnCancel
+        '
+        Me.BtnCancel.Location = New System.Drawing.Point(792, 587)
+        Me.BtnCancel.Name = "BtnCancel"
+        Me.BtnCancel.Size = New System.Drawing.Size(89, 39)
+        Me.BtnCancel.TabIndex = 5
+        Me.BtnCancel.Text = "キャンセル"
+        Me.BtnCancel.UseVisualStyleBackColor = True
+        '
+        'spdGAF
+        '
+        Me.spdGAF.AccessibleDescription = "spdGAF, Sheet1, Row 0, Column 0, 100"
+        Me.spdGAF.EditModeReplace = True
+        Me.spdGAF.FocusRenderer = DefaultFocusIndicatorRenderer1
+        Me.spdGAF.HorizontalScrollBar.Buttons = New FarPoint.Win.Spread.FpScrollBarButtonCollection("BackwardLineButton,ThumbTrack,ForwardLineButton")
+        Me.spdGAF.HorizontalScrollBar.Name = ""
+        Me.spdGAF.HorizontalScrollBar.Renderer = DefaultScrollBarRenderer1
+        Me.spdGAF.HorizontalScrollBar.TabIndex = 266
+        Me.spdGAF.HorizontalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.Never
+        Me.spdGAF.Location = New System.Drawing.Point(12, 7)
+        Me.spdGAF.Name = "spdGAF"
+        Me.spdGAF.RetainSelectionBlock = False
+        Me.spdGAF.RowSplitBoxPolicy = FarPoint.Win.Spread.SplitBoxPolicy.Never
+        Me.spdGAF.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.spdGAF_Sheet1})
+        Me.spdGAF.Size = New System.Drawing.Size(869, 574)
+        Me.spdGAF.Skin = FarPoint.Win.Spread.DefaultSpreadSkins.Classic
+        Me.spdGAF.TabIndex = 3
+        Me.spdGAF.VerticalScrollBar.Buttons = New FarPoint.Win.Spread.FpScrollBarButtonCollection("BackwardLineButton,ThumbTrack,ForwardLineButton")
+        Me.spdGAF.VerticalScrollBar.Name = ""
+        Me.spdGAF.VerticalScrollBar.Renderer = DefaultScrollBarRenderer2
+        Me.spdGAF.VerticalScrollBar.TabIndex = 267
+        Me.spdGAF.VerticalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.Never
+        Me.spdGAF.VisualStyles = FarPoint.Win.VisualStyles.[On]
+        '
+        'spdGAF_Sheet1
+        '
+        Me.spdGAF_Sheet1.Reset()
+        Me.spdGAF_Sheet1.SheetName = "Sheet1"
+        Me.spdGAF_Sheet1.ReferenceStyle = FarPoint.Win.Spread.Model.ReferenceStyle.R1C1
+        Me.spdGAF_Sheet1.ColumnCount = 3
+        Me.spdGAF_Sheet1.RowCount = 11
+        Me.spdGAF_Sheet1.NamedStyles = New FarPoint.Win.Spread.NamedStyleCollection
+        TextCellType1.ReadOnly = True
+        Me.spdGAF_Sheet1.Cells.Get(0, 0).CellType = TextCellType1
+        Me.spdGAF_Sheet1.Cells.Get(0, 0).Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
+        Me.spdGAF_Sheet1.Cells.Get(0, 0).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Center
+        Me.spdGAF_Sheet1.Cells.Get(0, 0).Value = "100"
+        Me.spdGAF_Sheet1.Cells.Get(0, 0).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+        TextCellType2.WordWrap = True
+        Me.spdGAF_Sheet1.Cells.Get(0, 1).CellType = TextCellType2
+        Me.spdGAF_Sheet1.Cells.Get(0, 1).Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.spdGAF_Sheet1.Cells.Get(0, 1).Locked = True
+        Me.spdGAF_Sheet1.Cells.Get(0, 1).Value = "広範囲の行動にわたって最高に機能しており、生活上の問題で手におえないものはなく、その人に多数の長所があるために他の人々から求められている。症状は何もない。"
+        Me.spdGAF_Sheet1.Cells.Get(0, 2).Value = "91-100"
+        Me.spdGAF_Sheet1.Cells.Get(1, 0).Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
+        Me.spdGAF_Sheet1.Cells.Get(1, 0).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Center
+        Me.spdGAF_Sheet1.Cells.Get(1, 0).ParseFormatInfo = CType(CultureInfo1.NumberFormat.Clone, System.Globalization.NumberFormatInfo)
+        CType(Me.spdGAF_Sheet1.Cells.Get(1, 0).ParseFormatInfo, System.Globalization.NumberFormatInfo).NumberDecimalDigits = 0
+        Me.spdGAF_Sheet1.Cells.Get(1, 0).ParseFormatString = "n"
+        Me.spdGAF_Sheet1.Cells.Get(1, 0).Value = 200
+        Me.spdGAF_Sheet1.Cells.Get(1, 0).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+        Me.spdGAF_Sheet1.Cells.Get(2, 0).Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
+        Me.spdGAF_Sheet1.Cells.Get(2, 0).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Center
+        Me.spdGAF_Sheet1.Cells.Get(2, 0).ParseFormatInfo = CType(CultureInfo1.NumberFormat.Clone, System.Globalization.NumberFormatInfo)
+        CType(Me.spdGAF_Sheet1.Cells.Get(2, 0).ParseFormatInfo, System.Globalization.NumberFormatInfo).NumberDecimalDigits = 0
+        Me.spdGAF_Sheet1.Cells.Get(2, 0).ParseFormatString = "n"
+        Me.spdGAF_Sheet1.Cells.Get(2, 0).Value = 100
+        Me.spdGAF_Sheet1.Cells.Get(2, 0).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+        Me.spdGAF_Sheet1.Cells.Get(3, 0).Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
+        Me.spdGAF_Sheet1.Cells.Get(3, 0).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Left
+        Me.spdGAF_Sheet1.Cells.Get(3, 0).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+        Me.spdGAF_Sheet1.Cells.Get(4, 0).Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
+        Me.spdGAF_Sheet1.Cells.Get(4, 0).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Left
+        Me.spdGAF_Sheet1.Cells.Get(4, 0).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+        Me.spdGAF_Sheet1.Cells.Get(5, 0).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Left
+        Me.spdGAF_Sheet1.Cells.Get(5, 0).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+        Me.spdGAF_Sheet1.ColumnFooter.DefaultStyle.NoteIndicatorColor = System.Drawing.Color.Red
+        Me.spdGAF_Sheet1.ColumnFooter.DefaultStyle.Parent = "HeaderDefault"
+        Me.spdGAF_Sheet1.ColumnFooterSheetCornerStyle.NoteIndicatorColor = System.Drawing.Color.Red
+        Me.spdGAF_Sheet1.ColumnFooterSheetCornerStyle.Parent = "RowHeaderDefault"
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 0).CellType = TextCellType3
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 0).Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 9.0!)
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 0).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Center
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 0).TabStop = False
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 0).Value = "GAF"
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 1).CellType = TextCellType4
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 1).Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 9.0!)
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 1).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Center
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 1).TabStop = False
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 1).Value = "所見"
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 2).CellType = TextCellType5
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 2).Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 9.0!)
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 2).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Center
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 2).TabStop = False
+        Me.spdGAF_Sheet1.ColumnHeader.Cells.Get(0, 2).Value = "値"
+        Me.spdGAF_Sheet1.ColumnHeader.Columns.Default.VisualStyles = FarPoint.Win.VisualStyles.[On]
+        Me.spdGAF_Sheet1.ColumnHeader.DefaultStyle.NoteIndicatorColor = System.Drawing.Color.Red
+        Me.spdGAF_Sheet1.ColumnHeader.DefaultStyle.Parent = "HeaderDefault"
+        Me.spdGAF_Sheet1.ColumnHeader.DefaultStyle.VisualStyles = FarPoint.Win.VisualStyles.[On]
+        Me.spdGAF_Sheet1.ColumnHeader.Rows.Default.VisualStyles = FarPoint.Win.VisualStyles.[On]
+        Me.spdGAF_Sheet1.Columns.Get(0).CellType = TextCellType6
+        Me.spdGAF_Sheet1.Columns.Get(0).Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
+        Me.spdGAF_Sheet1.Columns.Get(0).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Center
+        Me.spdGAF_Sheet1.Columns.Get(0).Label = "GAF"
+        Me.spdGAF_Sheet1.Columns.Get(0).Locked = True
+        Me.spdGAF_Sheet1.Columns.Get(0).TabStop = False
+        Me.spdGAF_Sheet1.Columns.Get(0).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+        Me.spdGAF_Sheet1.Columns.Get(0).Width = 47.0!
+        TextCellType7.MaxLength = 5000
+        TextCellType7.WordWrap = True
+        Me.spdGAF_Sheet1.Columns.Get(1).CellType = TextCellType7
+        Me.spdGAF_Sheet1.Columns.Get(1).Font = New System.Drawing.Font("MS UI Gothic", 9.0!)
+        Me.spdGAF_Sheet1.Columns.Get(1).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Left
+        Me.spdGAF_Sheet1.Columns.Get(1).Label = "所見"
+        Me.spdGAF_Sheet1.Columns.Get(1).Locked = True
+        Me.spdGAF_Sheet1.Columns.Get(1).TabStop = False
+        Me.spdGAF_Sheet1.Columns.Get(1).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+        Me.spdGAF_Sheet1.Columns.Get(1).Width = 760.0!
+        Me.spdGAF_Sheet1.Columns.Get(2).CellType = TextCellType8
+        Me.spdGAF_Sheet1.Columns.Get(2).Font = New System.Drawing.Font("MS UI Gothic", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
+        Me.spdGAF_Sheet1.Columns.Get(2).HorizontalAlignment = FarPoint.Win.Spread.CellHorizontalAlignment.Center
+        Me.spdGAF_Sheet1.Columns.Get(2).Label = "値"
+        Me.spdGAF_Sheet1.Columns.Get(2).Locked = True
+        Me.spdGAF_Sheet1.Columns.Get(2).TabStop = False
+        Me.spdGAF_Sheet1.Columns.Get(2).VerticalAlignment = FarPoint.Win.Spread.CellVerticalAlignment.Center
+        Me.spdGAF_Sheet1.Columns.Get(2).Width = 57.0!
+        Me.spdGAF_Sheet1.DefaultStyle.Font = New System.Drawing.Font("ＭＳ Ｐゴシック", 11.25!)
+        Me.spdGAF_Sheet1.DefaultStyle.Locked = True
+        Me.spdGAF_Sheet1.DefaultStyle.NoteIndicatorColor = System.Drawing.Color.Red
+        Me.spdGAF_Sheet1.DefaultStyle.Parent = "DataAreaDefault"
+        Me.spdGAF_Sheet1.OperationMode = FarPoint.Win.Spread.OperationMode.RowMode
+        Me.spdGAF_Sheet1.RowHeader.Columns.Default.Resizable = False
+        Me.spdGAF_Sheet1.RowHeader.Columns.Default.VisualStyles = FarPoint.Win.VisualStyles.[On]
+        Me.spdGAF_Sheet1.RowHeader.DefaultStyle.NoteIndicatorColor = System.Drawing.Color.Red
+        Me.spdGAF_Sheet1.RowHeader.DefaultStyle.Parent = "RowHeaderDefault"
+        Me.spdGAF_Sheet1.RowHeader.DefaultStyle.VisualStyles = FarPoint.Win.VisualStyles.[On]
+        Me.spdGAF_Sheet1.RowHeader.Rows.Default.Resizable = False
+        Me.spdGAF_Sheet1.RowHeader.Rows.Default.VisualStyles = FarPoint.Win.VisualStyles.[On]
+        Me.spdGAF_Sheet1.RowHeader.Visible = False
+        Me.spdGAF_Sheet1.Rows.Default.Resizable = False
+        Me.spdGAF_Sheet1.Rows.Get(0).Height = 50.0!
+        Me.spdGAF_Sheet1.Rows.Get(1).Height = 50.0!
+        Me.spdGAF_Sheet1.Rows.Get(2).Height = 50.0!
+        Me.spdGAF_Sheet1.Rows.Get(3).Height = 50.0!
+        Me.spdGAF_Sheet1.Rows.Get(4).Height = 50.0!
+        Me.spdGAF_Sheet1.Rows.Get(5).Height = 50.0!
+        Me.spdGAF_Sheet1.Rows.Get(6).Height = 50.0!
+        Me.spdGAF_Sheet1.Rows.Get(7).Height = 50.0!
+        Me.spdGAF_Sheet1.Rows.Get(8).Height = 50.0!
+        Me.spdGAF_Sheet1.Rows.Get(9).Height = 50.0!
+        Me.spdGAF_Sheet1.Rows.Get(10).Height = 50.0!
+        Me.spdGAF_Sheet1.SelectionStyle = FarPoint.Win.Spread.SelectionStyles.SelectionColors
+        Me.spdGAF_Sheet1.SheetCornerStyle.NoteIndicatorColor = System.Drawing.Color.Red
+        Me.spdGAF_Sheet1.SheetCornerStyle.Parent = "RowHeaderDefault"
+        Me.spdGAF_Sheet1.ReferenceStyle = FarPoint.Win.Spread.Model.ReferenceStyle.A1
+        '
+        'Button3
+        '
+        Me.Button3.Location = New System.Drawing.Point(518, 35)
+        Me.Button3.Name = "Button3"
+        Me.Button3.Size = New System.Drawing.Size(89, 39)
+        Me.Button3.TabIndex = 2
+        Me.Button3.Text = "検　索"
+        Me.Button3.UseVisualStyleBackColor = True
+        '
+        'FpSpread5
+        '
+        Me.FpSpread5.AccessibleDescription = "FpSpread5, Sheet1, Row 0, Column 0, 100"
+        Me.FpSpread5.EditModeReplace = True
+        Me.FpSpread5.FocusRenderer = DefaultFocusIndicatorRenderer1
+        Me.FpSpread5.HorizontalScrollBar.Buttons = New FarPoint.Win.Spread.FpScrollBarButtonCollection("BackwardLineButton,ThumbTrack,ForwardLineButton")
+        Me.FpSpread5.HorizontalScrollBar.Name = ""
+        Me.FpSpread5.HorizontalScrollBar.Renderer = DefaultScrollBarRenderer4
+        Me.FpSpread5.HorizontalScrollBar.TabIndex = 236
+        Me.FpSpread5.HorizontalScrollBarPolicy = FarPoint.Win.Spread.ScrollBarPolicy.Never
+        Me.FpSpread5.Location = New System.Drawing.Point(12, 93)
+        Me.FpSpread5.Name = "FpSpread5"
+        Me.FpSpread5.RetainSelectionBlock = False
+        Me.FpSpread5.RowSplitBoxPolicy = FarPoint.Win.Spread.SplitBoxPolicy.Never
+        Me.FpSpread5.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.spdGAF_Sheet1})
+        Me.FpSpread5.Size = New System.Drawing.Size(687, 320)
+        Me.FpSpread5.Skin = FarPoint.Win.Spread.DefaultSpreadSkins.Classic
+        Me.FpSpread5.TabIndex = 3
+        Me.FpSpread5.VerticalScrollBar.Buttons = New FarPoint.Win.Spread.FpScrollBarButtonCollection("BackwardLineButton,ThumbTrack,ForwardLineButton")
+        Me.FpSpread5.VerticalScrollBar.Name = ""
+        Me.FpSpread5.VerticalScrollBar.Renderer = DefaultScrollBarRenderer5
+        Me.FpSpread5.VerticalScrollBar.TabIndex = 237
+        Me.FpSpread5.VisualStyles = FarPoint.Win.VisualStyles.[On]
+        '
+        'frmGAFSearch
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(914, 637)
+        Me.Controls.Add(Me.btnOk)
+        Me.Controls.Add(Me.BtnCancel)
+        Me.Controls.Add(Me.spdGAF)
+        Me.MaximizeBox = False
+        Me.MaximumSize = New System.Drawing.Size(930, 675)
+        Me.MinimumSize = New System.Drawing.Size(930, 675)
+        Me.Name = "frmGAFSearch"
+        Me.Text = "GAF検索"
+        CType(Me.spdGAF, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.spdGAF_Sheet1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.FpSpread5, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents btnOk As System.Windows.Forms.Button
+    Friend WithEvents BtnCancel As System.Windows.Forms.Button
+    Friend WithEvents spdGAF As FarPoint.Win.Spread.FpSpread
+    Friend WithEvents spdGAF_Sheet1 As FarPoint.Win.Spread.SheetView
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents FpSpread5 As FarPoint.Win.Spread.FpSpread
+
+End Class
