@@ -25,7 +25,7 @@ Partial Public Class frmJyukeizu
     ''' <summary>
     ''' 樹形図のコマンド
     ''' </summary>
-    Public Property JYUKEIZUCOMMAND As JyukeizuCommandModel
+    'Public Property JYUKEIZUCOMMAND As JyukeizuCommandModel
 
 #Disable Warning CA1501 ' Avoid excessive inheritance 自動生成されたコードのため警告を無視する
     Public WithEvents Label19 As System.Windows.Forms.Label

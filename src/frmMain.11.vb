@@ -12,7 +12,7 @@ Partial Public Class frmMain
     ''' </summary>
     ''' <returns></returns>
     ''' <remarks></remarks>
-    Private Function getDpcHantei_Nenrei(ByVal wk_MDCCD As String, ByVal wk_MDCBUNRUICD As String, ByVal wk_Age As String, ByVal wk_Ninshinsyusu As String, ByVal wk_Weight As String, ByVal wk_BunbenjiSyukketu As String, ByVal wk_Jcs As String, ByVal wk_Gaf As String, ByVal wk_Burnix As String, ByVal wk_SuienA As String, ByVal wk_SuienB As String, ByVal MdbConnection As OleDbConnection) As Model.MST05_NENREITOUModel
+    Private Function getDpcHantei_Nenrei(ByVal wk_MDCCD As String, ByVal wk_MDCBUNRUICD As String, ByVal wk_Age As String, ByVal wk_Ninshinsyusu As String, ByVal wk_Weight As String, ByVal wk_BunbenjiSyukketu As String, ByVal wk_Jcs As String, ByVal wk_Gaf As String, ByVal wk_Burnix As String, ByVal wk_SuienA As String, ByVal wk_SuienB As String, ByVal MdbConnection As OleDbConnection) As MST05_NENREITOUModel
 
         Try
 

@@ -62,7 +62,7 @@ Partial Public Class frmMain
             Dim oleCon As New OleDb.OleDbConnection(wk_ConnectionString)
             oleCon.Open()
 
-            For Each model In listHantei
+            For Each model As MainHanteiWorkModel In listHantei
                 wk_ICD10 = model.GAMEN_ICD10CD
                 wk_MDC = model.GAMEN_MDC
                 wk_MDCBUNRUI = model.GAMEN_MDCBUNRUICD

@@ -248,8 +248,8 @@ Partial Public Class frmMain
     Private Sub txtChildPugh_LostFocus(sender As Object,
                             e As EventArgs) _
                             Handles txtChildPugh.LostFocus
-        If txtSuien.Text = String.Empty Then
-            txtSuien.Text = _defaultSuien
+        If txtChildPugh.Text = String.Empty Then
+            txtChildPugh.Text = _defaultChildPugh
         End If
     End Sub
 

@@ -78,7 +78,7 @@ Partial Public Class frmMain
                     ' Only the first diagnosis row is checked. A Nothing cell compares equal to
                     ' String.Empty here, so a chart with no diagnosis loads without running the
                     ' search.
-                    If Me.spdIcd10_Sheet1.Cells(0, Me.spdIcd10.Cols.ICD10CD.Index).Value <> String.Empty Then
+                    If Me.spdIcd10_Sheet1.Cells(0, colIndex_spdIcd10.ICD10CD).Value <> String.Empty Then
                         ' The guard is cleared before PerformClick. A run handler that checks this
                         ' flag would otherwise return at once.
                         Me._eventCancelFlg = False
@@ -198,14 +198,14 @@ Partial Public Class frmMain
             Me._eventCancelFlg = True
             Select Case e.Column
                 ' The comment button column has no action in this handler.
-                Case Me.spdMain.Cols.CommentBtn.Index
-                Case Me.spdMain.Cols.CopyBtn.Index
+                Case colIndex_spdMain.SELGURAPH
+                Case colIndex_spdMain.BTNCOPYYOKO
                     Dim strHeaderText As String = String.Empty
                     Dim strValueText As String = String.Empty
                     ' Only visible columns to the left of CopyBtn are copied. Each header and
                     ' value is followed by a tab, so both lines end in a tab. For example, columns
                     ' A and B holding 1 and 2 give "A\tB\t\r\n1\t2\t".
-                    For i As Integer = 0 To Me.spdMain.Cols.CopyBtn.Index - 1
+                    For i As Integer = 0 To colIndex_spdMain.BTNCOPYYOKO - 1
                         If Me.spdMain.ActiveSheet.Columns(i).Visible = True Then
                             strHeaderText = strHeaderText & Me.spdMain.ActiveSheet.Columns(i).Label
                             strValueText = strValueText & Me.spdMain.ActiveSheet.Cells(e.Row, i).Text
@@ -216,11 +216,11 @@ Partial Public Class frmMain
                     ' This text always holds at least the line break, so SetText never receives an
                     ' empty string here.
                     My.Computer.Clipboard.SetText(strHeaderText & vbCrLf & strValueText)
-                Case Me.spdMain.Cols.CopyBtn2.Index
+                Case colIndex_spdMain.BTNCOPYTATE
                     Dim strValueText As String = String.Empty
                     ' This uses the same column range as CopyBtn, but writes one "label\tvalue"
                     ' line per column. For example, "A\t1\r\nB\t2\r\n".
-                    For i As Integer = 0 To Me.spdMain.Cols.CopyBtn.Index - 1
+                    For i As Integer = 0 To colIndex_spdMain.BTNCOPYYOKO - 1
                         If Me.spdMain.ActiveSheet.Columns(i).Visible = True Then
                             strValueText = strValueText & Me.spdMain.ActiveSheet.Columns(i).Label & vbTab
                             strValueText = strValueText & Me.spdMain.ActiveSheet.Cells(e.Row, i).Text & vbCrLf
@@ -316,18 +316,16 @@ Partial Public Class frmMain
             Me.chkMonth.Checked = Me._defaultchkMonth     '月齢フラグ
             ' The comment button column is shown only when one of the graph buttons is visible.
             If Me.btnGraphSuii.Visible = True OrElse Me.btnGraphRui.Visible = True Then
-                Me.spdMain_Sheet1.SetColumnVisible(Me.spdMain.Cols.CommentBtn.Index, True)
+                Me.spdMain_Sheet1.SetColumnVisible(colIndex_spdMain.SELGURAPH, True)
             Else
-                Me.spdMain_Sheet1.SetColumnVisible(Me.spdMain.Cols.CommentBtn.Index, False)
+                Me.spdMain_Sheet1.SetColumnVisible(colIndex_spdMain.SELGURAPH, False)
             End If
-            Me.spdMain_Sheet1.SetColumnVisible(Me.spdMain.Cols.KamiKeitaiJiKanriOnly.Index, False)
-            Me.spdIcd10_Sheet1.SetColumnVisible(Me.spdIcd10.Cols.KamiKeitaiSaikohiOnly.Index, False)
-            Me.spdOpe_Sheet1.SetColumnVisible(Me.spdOpe.Cols.KamiKeitaiIcd10AllData.Index, False)
-            Me.spdOpe_Sheet1.SetColumnVisible(Me.spdOpe.Cols.SEL.Index, False)
-            Me.spdDispose1_Sheet1.SetColumnVisible(Me.spdDispose1.Cols.KamiKeitaiIcd10AllData.Index, False)
-            Me.spdDispose1_Sheet1.SetColumnVisible(Me.spdDispose1.Cols.SEL.Index, False)
-            Me.spdDispose2_Sheet1.SetColumnVisible(Me.spdDispose2.Cols.KamiKeitaiIcd10AllData.Index, False)
-            Me.spdDispose2_Sheet1.SetColumnVisible(Me.spdDispose2.Cols.SEL.Index, False)
+            Me.spdOpe_Sheet1.SetColumnVisible(colIndex_spdOpe.SHIKKANCDALL, False)
+            Me.spdOpe_Sheet1.SetColumnVisible(colIndex_spdOpe.SEL, False)
+            Me.spdDispose1_Sheet1.SetColumnVisible(colIndex_spdDispose1.SHIKKANCDALL, False)
+            Me.spdDispose1_Sheet1.SetColumnVisible(colIndex_spdDispose1.SEL, False)
+            Me.spdDispose2_Sheet1.SetColumnVisible(colIndex_spdDispose2.SHIKKANCDALL, False)
+            Me.spdDispose2_Sheet1.SetColumnVisible(colIndex_spdDispose2.SEL, False)
 
             '性別コンボボックスの設定
             Call setComboData_SEX()
@@ -343,7 +341,7 @@ Partial Public Class frmMain
             'フォーカス
             Me.spdIcd10.Focus()
 
-            Me.spdIcd10_Sheet1.ActiveColumnIndex = Me.spdIcd10.Cols.ICD10CD.Index
+            Me.spdIcd10_Sheet1.ActiveColumnIndex = colIndex_spdIcd10.ICD10CD
 
             Return True
         Catch ex As Exception
@@ -405,7 +403,7 @@ Partial Public Class frmMain
             cmbSJ_RYOIKI.ItemData = cmbVal
             cmbSJ_RYOIKI.ButtonAlign = FarPoint.Win.ButtonAlign.Right
             cmbSJ_RYOIKI.EditorValue = EditorValue.ItemData
-            Me.spdOpe_Sheet1.Columns.Get(Me.spdOpe.Cols.SOKUSU.Index).CellType = cmbSJ_RYOIKI
+            Me.spdOpe_Sheet1.Columns.Get(colIndex_spdOpe.SOKUSU).CellType = cmbSJ_RYOIKI
 
         Catch ex As Exception
             Throw
@@ -501,19 +499,19 @@ Partial Public Class frmMain
             For i As Integer = 0 To Me.spdIcd10_Sheet1.RowCount - 1
                 ' Trim turns a Nothing cell into an empty string, so rows with a blank code are
                 ' skipped.
-                If Trim(Me.spdIcd10_Sheet1.Cells(i, Me.spdIcd10.Cols.ICD10CD.Index).Value) <> String.Empty Then
+                If Trim(Me.spdIcd10_Sheet1.Cells(i, colIndex_spdIcd10.ICD10CD).Value) <> String.Empty Then
                     list = New MAINIcd10Model
 
                     With list
                         ' Column 0 is read as the SAIKOHI flag. CBool of an empty cell gives
                         ' False.
                         .SAIKOHI = CBool(Me.spdIcd10_Sheet1.Cells(i, 0).Value)
-                        .ICD10CD = CStr(Me.spdIcd10_Sheet1.Cells(i, Me.spdIcd10.Cols.ICD10CD.Index).Value)
-                        .BYONAME = CStr(Me.spdIcd10_Sheet1.Cells(i, Me.spdIcd10.Cols.BYONAME.Index).Value)
+                        .ICD10CD = CStr(Me.spdIcd10_Sheet1.Cells(i, colIndex_spdIcd10.ICD10CD).Value)
+                        .BYONAME = CStr(Me.spdIcd10_Sheet1.Cells(i, colIndex_spdIcd10.BYONAME).Value)
                         ' The combined code is split into its first two characters and the next
                         ' four. For example, "040080" gives MDCCD "04" and MDCBUNRUICD "0080".
-                        .MDCCD = Mid(CStr(Me.spdIcd10_Sheet1.Cells(i, Me.spdIcd10.Cols.MDCBUNRUICD.Index).Value), 1, 2)
-                        .MDCBUNRUICD = Mid(CStr(Me.spdIcd10_Sheet1.Cells(i, Me.spdIcd10.Cols.MDCBUNRUICD.Index).Value), 3, 4)
+                        .MDCCD = Mid(CStr(Me.spdIcd10_Sheet1.Cells(i, colIndex_spdIcd10.SHIKKANCD).Value), 1, 2)
+                        .MDCBUNRUICD = Mid(CStr(Me.spdIcd10_Sheet1.Cells(i, colIndex_spdIcd10.SHIKKANCD).Value), 3, 4)
                     End With
 
                     Icd10list.Add(list)
@@ -544,10 +542,10 @@ Partial Public Class frmMain
                     list = New MAINOpeModel
 
                     With list
-                        .SEL = CBool(Me.spdOpe_Sheet1.Cells(i, Me.spdOpe.Cols.SEL.Index).Value)
-                        .KCD = CStr(Me.spdOpe_Sheet1.Cells(i, Me.spdOpe.Cols.KCD.Index).Value)
-                        .TENSUNAM = CStr(Me.spdOpe_Sheet1.Cells(i, Me.spdOpe.Cols.TENSUNAM.Index).Value)
-                        .SOKUSU = CStr(Me.spdOpe_Sheet1.Cells(i, Me.spdOpe.Cols.SOKUSU.Index).Value)
+                        .SEL = CBool(Me.spdOpe_Sheet1.Cells(i, colIndex_spdOpe.SEL).Value)
+                        .KCD = CStr(Me.spdOpe_Sheet1.Cells(i, colIndex_spdOpe.KCD).Value)
+                        .TENSUNAM = CStr(Me.spdOpe_Sheet1.Cells(i, colIndex_spdOpe.TENSUNAM).Value)
+                        .SOKUSU = CStr(Me.spdOpe_Sheet1.Cells(i, colIndex_spdOpe.SOKUSU).Value)
                     End With
 
                     Opelist.Add(list)
@@ -588,14 +586,14 @@ Partial Public Class frmMain
             For Each list As MAINOpeModel In opelist
 
                 ' Each restored row is marked selected, so the get method collects it again.
-                Me.spdOpe_Sheet1.Cells(index, Me.spdOpe.Cols.SEL.Index).Value = True
-                Me.spdOpe_Sheet1.Cells(index, Me.spdOpe.Cols.KCD.Index).Value = list.KCD
-                Me.spdOpe_Sheet1.Cells(index, Me.spdOpe.Cols.TENSUNAM.Index).Value = list.TENSUNAM
+                Me.spdOpe_Sheet1.Cells(index, colIndex_spdOpe.SEL).Value = True
+                Me.spdOpe_Sheet1.Cells(index, colIndex_spdOpe.KCD).Value = list.KCD
+                Me.spdOpe_Sheet1.Cells(index, colIndex_spdOpe.TENSUNAM).Value = list.TENSUNAM
                 ' The all-diagnosis string is stored first, and the part code is then derived from
                 ' it.
                 strOpeIcd10 = getOpeAllShikkanData(list.KCD)
-                Me.spdOpe_Sheet1.Cells(index, Me.spdOpe.Cols.KamiKeitaiIcd10AllData.Index).Value = strOpeIcd10
-                Me.spdOpe_Sheet1.Cells(index, Me.spdOpe.Cols.KamiKeitaiBuiCode.Index).Value = getIcd10ShikkanData(strOpeIcd10)
+                Me.spdOpe_Sheet1.Cells(index, colIndex_spdOpe.SHIKKANCDALL).Value = strOpeIcd10
+                Me.spdOpe_Sheet1.Cells(index, colIndex_spdOpe.SHIKKANCDICD10).Value = getIcd10ShikkanData(strOpeIcd10)
                 index += 1
             Next
 
@@ -621,9 +619,9 @@ Partial Public Class frmMain
                     list = New MAINDispose1Model
 
                     With list
-                        .SEL = CBool(Me.spdDispose1_Sheet1.Cells(i, Me.spdDispose1.Cols.SEL.Index).Value)
-                        .DISPOSECD = CStr(Me.spdDispose1_Sheet1.Cells(i, Me.spdDispose1.Cols.DISPOSECD.Index).Value)
-                        .DISPOSENAME = CStr(Me.spdDispose1_Sheet1.Cells(i, Me.spdDispose1.Cols.DISPOSENAME.Index).Value)
+                        .SEL = CBool(Me.spdDispose1_Sheet1.Cells(i, colIndex_spdDispose1.SEL).Value)
+                        .DISPOSECD = CStr(Me.spdDispose1_Sheet1.Cells(i, colIndex_spdDispose1.DISPOSECD).Value)
+                        .DISPOSENAME = CStr(Me.spdDispose1_Sheet1.Cells(i, colIndex_spdDispose1.DISPOSENAME).Value)
                     End With
 
                     Opelist.Add(list)
@@ -660,12 +658,12 @@ Partial Public Class frmMain
                 Me.spdDispose1_Sheet1.RowCount = dispase1list.Count + 1
             End If
             For Each list As MAINDispose1Model In dispase1list
-                Me.spdDispose1_Sheet1.Cells(index, Me.spdDispose1.Cols.SEL.Index).Value = True
-                Me.spdDispose1_Sheet1.Cells(index, Me.spdDispose1.Cols.DISPOSECD.Index).Value = list.DISPOSECD
-                Me.spdDispose1_Sheet1.Cells(index, Me.spdDispose1.Cols.DISPOSENAME.Index).Value = list.DISPOSENAME
+                Me.spdDispose1_Sheet1.Cells(index, colIndex_spdDispose1.SEL).Value = True
+                Me.spdDispose1_Sheet1.Cells(index, colIndex_spdDispose1.DISPOSECD).Value = list.DISPOSECD
+                Me.spdDispose1_Sheet1.Cells(index, colIndex_spdDispose1.DISPOSENAME).Value = list.DISPOSENAME
                 strDispose1Icd10 = getDispose1AllShikkanData(list.DISPOSECD)
-                Me.spdDispose1_Sheet1.Cells(index, Me.spdDispose1.Cols.KamiKeitaiIcd10AllData.Index).Value = strDispose1Icd10
-                Me.spdDispose1_Sheet1.Cells(index, Me.spdDispose1.Cols.KamiKeitaiBuiCode.Index).Value = getIcd10ShikkanData(strDispose1Icd10)
+                Me.spdDispose1_Sheet1.Cells(index, colIndex_spdDispose1.SHIKKANCDALL).Value = strDispose1Icd10
+                Me.spdDispose1_Sheet1.Cells(index, colIndex_spdDispose1.SHIKKANCDICD10).Value = getIcd10ShikkanData(strDispose1Icd10)
 
                 index += 1
             Next
@@ -692,9 +690,9 @@ Partial Public Class frmMain
                     list = New MAINDispose2Model
 
                     With list
-                        .SEL = CBool(Me.spdDispose2_Sheet1.Cells(i, Me.spdDispose2.Cols.SEL.Index).Value)
-                        .DISPOSECD = CStr(Me.spdDispose2_Sheet1.Cells(i, Me.spdDispose2.Cols.DISPOSECD.Index).Value)
-                        .DISPOSENAME = CStr(Me.spdDispose2_Sheet1.Cells(i, Me.spdDispose2.Cols.DISPOSENAME.Index).Value)
+                        .SEL = CBool(Me.spdDispose2_Sheet1.Cells(i, colIndex_spdDispose2.SEL).Value)
+                        .DISPOSECD = CStr(Me.spdDispose2_Sheet1.Cells(i, colIndex_spdDispose2.DISPOSECD).Value)
+                        .DISPOSENAME = CStr(Me.spdDispose2_Sheet1.Cells(i, colIndex_spdDispose2.DISPOSENAME).Value)
                     End With
 
                     Opelist.Add(list)
@@ -731,12 +729,12 @@ Partial Public Class frmMain
                 Me.spdDispose2_Sheet1.RowCount = dispase2list.Count + 1
             End If
             For Each list As MAINDispose2Model In dispase2list
-                Me.spdDispose2_Sheet1.Cells(index, Me.spdDispose2.Cols.SEL.Index).Value = True
-                Me.spdDispose2_Sheet1.Cells(index, Me.spdDispose2.Cols.DISPOSECD.Index).Value = list.DISPOSECD
-                Me.spdDispose2_Sheet1.Cells(index, Me.spdDispose2.Cols.DISPOSENAME.Index).Value = list.DISPOSENAME
+                Me.spdDispose2_Sheet1.Cells(index, colIndex_spdDispose2.SEL).Value = True
+                Me.spdDispose2_Sheet1.Cells(index, colIndex_spdDispose2.DISPOSECD).Value = list.DISPOSECD
+                Me.spdDispose2_Sheet1.Cells(index, colIndex_spdDispose2.DISPOSENAME).Value = list.DISPOSENAME
                 strDispose2Icd10 = getDispose2AllShikkanData(list.DISPOSECD)
-                Me.spdDispose2_Sheet1.Cells(index, Me.spdDispose2.Cols.KamiKeitaiIcd10AllData.Index).Value = strDispose2Icd10
-                Me.spdDispose2_Sheet1.Cells(index, Me.spdDispose2.Cols.KamiKeitaiBuiCode.Index).Value = getIcd10ShikkanData(strDispose2Icd10)
+                Me.spdDispose2_Sheet1.Cells(index, colIndex_spdDispose2.SHIKKANCDALL).Value = strDispose2Icd10
+                Me.spdDispose2_Sheet1.Cells(index, colIndex_spdDispose2.SHIKKANCDICD10).Value = getIcd10ShikkanData(strDispose2Icd10)
 
                 index += 1
             Next
