@@ -150,7 +150,7 @@ Namespace Global.System.Data.OleDb
                 Dim columns As New List(Of DataColumn)
                 For i = 0 To names.Count - 1
                     Dim name = names(i)
-                    If names.FindAll(Function(n) String.Equals(n, names(i), StringComparison.OrdinalIgnoreCase)).Count > 1 Then
+                    If names.FindAll(Function(n) String.Equals(n, name, StringComparison.OrdinalIgnoreCase)).Count > 1 Then
                         Dim table = CStr(schema.Rows(i)("BaseTableName") & "")
                         If table <> String.Empty Then name = table & "." & name
                     End If
