@@ -742,7 +742,7 @@ Partial Public Class frmMain
     ''' <returns>値</returns>
     Private Function getXmlAttrValue(node As Xml.XmlNode, attrName As String) As String
 
-        Dim attr As Xml.XmlAttribute = node.Attributes.Item(attrName)
+        Dim attr As Xml.XmlAttribute = node.Attributes(attrName)
 
         ' タグのアトリビュートが存在しない場合
         If attr Is Nothing Then
