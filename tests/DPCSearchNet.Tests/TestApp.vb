@@ -75,6 +75,23 @@ Public Module TestApp
         Return frm
     End Function
 
+    ''' <summary>
+    ''' Acts on the next dialog of type T once it is open and shown: the modal loop that the
+    ''' program runs keeps firing the timer.
+    ''' </summary>
+    Public Sub OnDialog(Of T As Form)(ByVal action As Action(Of T))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim dlg = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                   If dlg Is Nothing Then Return
+                                   timer.Stop()
+                                   timer.Dispose()
+                                   Pump()
+                                   action(dlg)
+                               End Sub
+        timer.Start()
+    End Sub
+
     ''' <summary>Calls one of a form's own event handlers, as the control would.</summary>
     Public Sub Raise(ByVal form As Object, ByVal handler As String, ByVal e As EventArgs)
         Dim m = form.GetType().GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
