@@ -237,6 +237,7 @@ Namespace Global.FarPoint.Win.Spread
                     If v IsNot Nothing AndAlso CStr(v) <> String.Empty Then header.Add(CStr(v))
                 Next
                 gc.HeaderText = String.Join(vbLf, header)
+                gc.MinimumWidth = 2
                 gc.Width = Math.Max(2, CInt(col.Width))
                 gc.Visible = col.Visible
                 gc.SortMode = If(col.AllowAutoSort, DataGridViewColumnSortMode.Programmatic, DataGridViewColumnSortMode.NotSortable)
