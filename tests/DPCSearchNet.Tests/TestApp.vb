@@ -79,10 +79,10 @@ Public Module TestApp
     ''' Acts on the next dialog of type T once it is open and shown: the modal loop that the
     ''' program runs keeps firing the timer.
     ''' </summary>
-    Public Sub OnDialog(Of T As Form)(ByVal action As Action(Of T))
+    Public Sub OnDialog(Of T As Form)(ByVal action As Action(Of T), Optional ByVal which As Func(Of T, Boolean) = Nothing)
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick, Sub()
-                                   Dim dlg = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible)
+                                   Dim dlg = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(f) f.Visible AndAlso (which Is Nothing OrElse which(f)))
                                    If dlg Is Nothing Then Return
                                    timer.Stop()
                                    timer.Dispose()
@@ -90,6 +90,24 @@ Public Module TestApp
                                    action(dlg)
                                End Sub
         timer.Start()
+    End Sub
+
+    Private Iterator Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+        For Each c As Control In parent.Controls
+            Yield c
+            For Each d In AllControls(c)
+                Yield d
+            Next
+        Next
+    End Function
+
+    ''' <summary>Answers the next file dialog with the given path and its Save button.</summary>
+    Public Sub OnFileDialog(ByVal path As String)
+        OnDialog(Of Form)(Sub(dlg)
+                              Dim name = AllControls(dlg).OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                              name.Text = path
+                              AllControls(dlg).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                          End Sub, Function(f) AllControls(f).OfType(Of Button)().Any(Function(b) b.Text.Replace("&", "") = "Save"))
     End Sub
 
     ''' <summary>Calls one of a form's own event handlers, as the control would.</summary>
