@@ -256,8 +256,8 @@ Public Class frmSendMail
             '送信インスタンス生成
             Dim client As New SmtpClient
             ' Port 587 is the SMTP submission port, which normally requires authentication.
-            client.Host = "mail56.onamae.ne.jp"
-            client.Port = CInt("587")
+            client.Host = My.Settings.MailHost
+            client.Port = My.Settings.MailPort
             client.DeliveryMethod = SmtpDeliveryMethod.Network
             client.Credentials = New NetworkCredential("registration@mailhost.example", "YOUR_SMTP_PASSWORD")
             'メール送信処理
