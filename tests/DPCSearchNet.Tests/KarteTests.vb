@@ -108,6 +108,17 @@ Public Class KarteTests
     End Sub
 
     <Fact>
+    Public Sub Closing_after_a_save_compacts_the_data_mdb_and_keeps_the_changed_coefficient()
+        Dim frm = SavedCase()
+        frm.txtKeisu.Text = "1.2500"
+        frm.Close()
+        Assert.Equal({"1.2500"}, IO.File.ReadAllLines(IO.Path.Combine(TestApp.AppDir, "KeisuEntry.txt")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(TestApp.MdbDir, "Work.mdb")))
+        Assert.Equal(1, New KarteDA().GetKarteCnt("1001", ""))
+        Assert.DoesNotContain(TestApp.Messages, Function(m) m.StartsWith("予期せぬエラー"))
+    End Sub
+
+    <Fact>
     Public Sub A_save_without_a_patient_number_is_refused()
         Using frm = TestApp.OpenMain()
             frm.btnDataSave.PerformClick()
