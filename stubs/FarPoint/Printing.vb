@@ -370,6 +370,7 @@ Namespace Global.FarPoint.Win.Spread
 
         Public Sub New(job As SheetPrintJob, doc As PrintDocument)
             Text = "印刷プレビュー"
+            Font = New Font("MS UI Gothic", 9.0F)
             Width = 1000
             Height = 750
             StartPosition = FormStartPosition.CenterScreen
