@@ -728,7 +728,6 @@ Namespace Global.FarPoint.Win.Spread
         Public Property Tag As Object
         Public Property PrintInfo As New PrintInfo
         Public Property Protect As Boolean = True
-        Private _columnHeaderVisible As Boolean = True
         Public Property ColumnHeaderVisible As Boolean
             Get
                 Return ColumnHeader.Visible
@@ -793,7 +792,6 @@ Namespace Global.FarPoint.Win.Spread
             For i = 0 To order.Count - 1
                 For c = 0 To _columnCount - 1
                     Dim src = FindCell(order(i), c)
-                    Dim dst = GetCell(row + i, c)
                     Dim copy As New Cell(Me, row + i, c, row + i, c)
                     If src IsNot Nothing Then copy.CopyFrom(src)
                     moved(Key(row + i, c)) = copy
