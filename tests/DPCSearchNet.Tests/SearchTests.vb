@@ -71,6 +71,18 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub A_discharge_date_outside_the_year_switches_to_the_year_that_holds_it()
+        Using frm = TestApp.OpenMain()
+            TestApp.TypeInto(frm, "spdIcd10", 0, 1, "K359")
+            frm.txtNyuinDate.Text = "20221220"
+            frm.txtTaiinDate.Text = "20230101"
+            Assert.Contains("入力された退院年月日は、表示中の年度の範囲外です。" & vbCrLf & "年度を切り替えますか？", TestApp.Messages)
+            Assert.Equal("2022", frm.txtMDBVersion.Text)
+            Assert.Equal({"060100xx99x0xx"}, ResultCodes(frm))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub The_copy_button_puts_the_result_row_on_the_clipboard()
         Using frm = TestApp.OpenMain()
             TestApp.TypeInto(frm, "spdIcd10", 0, 1, "K359")
