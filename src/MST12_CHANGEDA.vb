@@ -75,10 +75,7 @@ Public Class MST12_CHANGEDA
 
         Dim dt As New DataTable
         If MdbConnection Is Nothing Then
-            Using cn = MdbAccess.CreateConnection()
-                cn.Open()
-                MdbAccess.Fill(sql.ToString, dt, cn, values.ToArray())
-            End Using
+            MdbAccess.Fill(sql.ToString, dt, values.ToArray())
         Else
             MdbAccess.Fill(sql.ToString, dt, MdbConnection, values.ToArray())
         End If

@@ -15,12 +15,9 @@ Public Class MST_SYOBYODA
         sql.Append("   AND ((? = '1' AND CHANGEKBN = '1') OR (? <> '1' AND CHANGEKBN <> '1')) ")
         sql.Append(" ORDER BY ICD10CD, RESEDENCD ")
         Dim dt As New DataTable
-        Using cn = MdbAccess.CreateConnection()
-            cn.Open()
-            With JYOKEN
-                MdbAccess.Fill(sql.ToString, dt, cn, .ICD10CD & "", .BYONAME & "", .BYOKANANAME & "", .CHANGEKBN & "", .CHANGEKBN & "")
-            End With
-        End Using
+        With JYOKEN
+            MdbAccess.Fill(sql.ToString, dt, .ICD10CD & "", .BYONAME & "", .BYOKANANAME & "", .CHANGEKBN & "", .CHANGEKBN & "")
+        End With
         Return dt
     End Function
 

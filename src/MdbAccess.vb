@@ -57,10 +57,10 @@ Public Module MdbAccess
     End Function
 
     ''' <summary>Runs a query on the year MDB into the given table.</summary>
-    Public Sub Fill(ByVal sql As String, ByVal dt As DataTable)
+    Public Sub Fill(ByVal sql As String, ByVal dt As DataTable, ParamArray ByVal values() As Object)
         Using cn = CreateConnection()
             cn.Open()
-            Fill(sql, dt, cn)
+            Fill(sql, dt, cn, values)
         End Using
     End Sub
 

@@ -237,8 +237,8 @@ Namespace Global.FarPoint.Win.Spread
         End Sub
 
         ''' <summary>A font in world units (hundredths of an inch) at the zoom.</summary>
-        Private Function PrintFont(f As Font, zoom As Single) As Font
-            Return New Font(f.FontFamily, f.SizeInPoints * 100.0F / 72.0F * zoom, f.Style, GraphicsUnit.World)
+        Private Function PrintFont(f As Font) As Font
+            Return New Font(f.FontFamily, f.SizeInPoints * 100.0F / 72.0F * _zoom, f.Style, GraphicsUnit.World)
         End Function
 
         Private Sub DrawPage(g As Graphics, index As Integer)
@@ -253,7 +253,7 @@ Namespace Global.FarPoint.Win.Spread
                     Dim rc As New RectangleF(x, y, Scale(_sheet.Columns(c).Width), HeaderHeight())
                     g.FillRectangle(Brushes.Gainsboro, rc)
                     g.DrawRectangle(Pens.Gray, rc.X, rc.Y, rc.Width, rc.Height)
-                    Using f = PrintFont(Control.DefaultFont, _zoom), sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
+                    Using f = PrintFont(Control.DefaultFont), sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Center}
                         Dim text = String.Join(vbLf, Enumerable.Range(0, _sheet.ColumnHeader.RowCount).Select(Function(hr) _sheet.ColumnHeader.Cells(hr, c).Value & "").Where(Function(t) t <> ""))
                         g.DrawString(text, f, Brushes.Black, rc, sf)
                     End Using
@@ -293,7 +293,7 @@ Namespace Global.FarPoint.Win.Spread
             Dim text = cell.Text
             If text = String.Empty OrElse TypeOf _sheet.EffectiveCellType(r, c) Is FarPoint.Win.Spread.CellType.CheckBoxCellType Then Return
             Dim wrap = TryCast(_sheet.EffectiveCellType(r, c), FarPoint.Win.Spread.CellType.TextCellType)
-            Using f = PrintFont(_sheet.EffectiveFont(r, c), _zoom), sf As New StringFormat
+            Using f = PrintFont(_sheet.EffectiveFont(r, c)), sf As New StringFormat
                 If wrap Is Nothing OrElse Not wrap.WordWrap Then sf.FormatFlags = StringFormatFlags.NoWrap
                 sf.LineAlignment = StringAlignment.Center
                 Dim align = If(cell.HAlign.HasValue, cell.HAlign.Value, _sheet.Columns(c).HorizontalAlignment)
