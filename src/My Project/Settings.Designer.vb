@@ -1,7 +1,7 @@
 Namespace My
 
     ' The program's settings (My Project/Settings.settings): the registration mail's SMTP server.
-    ' DPCSearchNet.exe.config (userSettings) sets other values.
+    ' DPCSearchNet.exe.config (applicationSettings) sets other values.
     Partial Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
 
@@ -13,26 +13,20 @@ Namespace My
             End Get
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(),
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("mail56.onamae.ne.jp")>
-        Public Property MailHost() As String
+        Public ReadOnly Property MailHost() As String
             Get
                 Return CType(Me("MailHost"), String)
             End Get
-            Set(ByVal value As String)
-                Me("MailHost") = value
-            End Set
         End Property
 
-        <Global.System.Configuration.UserScopedSettingAttribute(),
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.DefaultSettingValueAttribute("587")>
-        Public Property MailPort() As Integer
+        Public ReadOnly Property MailPort() As Integer
             Get
                 Return CType(Me("MailPort"), Integer)
             End Get
-            Set(ByVal value As Integer)
-                Me("MailPort") = value
-            End Set
         End Property
     End Class
 

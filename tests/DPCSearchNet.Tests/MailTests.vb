@@ -21,8 +21,8 @@ Public Class MailTests
                                                End Sub
         _server.BeginOutputReadLine()
         Assert.True(ready.WaitOne(30000))
-        DPCSearchNet.My.MySettings.Default.MailHost = "127.0.0.1"
-        DPCSearchNet.My.MySettings.Default.MailPort = Port
+        DPCSearchNet.My.MySettings.Default("MailHost") = "127.0.0.1"
+        DPCSearchNet.My.MySettings.Default("MailPort") = Port
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
