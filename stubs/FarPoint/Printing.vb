@@ -380,8 +380,9 @@ Namespace Global.FarPoint.Win.Spread
                 pages.Controls.Add(New PictureBox With {.Image = bmp, .Size = bmp.Size, .Margin = New Padding(10)})
             Next
             Dim bar As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 34}
-            Dim print As New Button With {.Text = "印刷", .Width = 90}
-            Dim closeButton As New Button With {.Text = "閉じる", .Width = 90}
+            ' AutoSize: under Mono a Japanese caption's line is taller than a default button, and is then not drawn.
+            Dim print As New Button With {.Text = "印刷", .Width = 90, .AutoSize = True}
+            Dim closeButton As New Button With {.Text = "閉じる", .Width = 90, .AutoSize = True}
             AddHandler print.Click, Sub()
                                         Using dlg As New PrintDialog With {.Document = doc}
                                             If dlg.ShowDialog(Me) = DialogResult.OK Then doc.Print()

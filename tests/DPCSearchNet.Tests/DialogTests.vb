@@ -109,4 +109,23 @@ Public Class DialogTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub The_help_window_lists_the_version_history_and_marks_the_chosen_version()
+        Using frm = TestApp.OpenMain()
+            frm.btnHelp.PerformClick()
+            TestApp.Pump()
+            Dim help = DPCSearchNet.My.MyProject.Forms.frmHelp
+            help.TrvHelp.SelectedNode = help.TrvHelp.Nodes.Find("Node2", False).Single()
+            Assert.True(help.pnlNode2.Visible)
+            Assert.Equal(41, help.spdVer_Sheet1.RowCount)
+            Assert.Equal("6.0.3", help.spdVer_Sheet1.Cells(40, 0).Value)
+            Assert.Equal("2025/04/03", help.spdVer_Sheet1.Cells(40, 1).Value)
+            help.TrvHelp.SelectedNode = help.TrvHelp.Nodes.Find("Node2_3.0.1", True).Single()
+            Assert.Equal(18, help.spdVer_Sheet1.ActiveRowIndex)
+            Assert.Equal(Drawing.Color.Aqua, help.spdVer_Sheet1.Cells(18, 2).BackColor)
+            Assert.NotEqual(Drawing.Color.Aqua, help.spdVer_Sheet1.Cells(17, 2).BackColor)
+            help.Close()
+        End Using
+    End Sub
+
 End Class

@@ -92,7 +92,7 @@ Public Module TestApp
         timer.Start()
     End Sub
 
-    Private Iterator Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
+    Public Iterator Function AllControls(ByVal parent As Control) As IEnumerable(Of Control)
         For Each c As Control In parent.Controls
             Yield c
             For Each d In AllControls(c)

@@ -62,4 +62,23 @@ Public Class TreeTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub The_print_preview_shows_the_page_of_the_shown_tree()
+        Dim page As Drawing.Bitmap = Nothing
+        Using frm = TestApp.OpenMain()
+            TestApp.TypeInto(frm, "spdIcd10", 0, 1, "K359")
+            TestApp.OnDialog(Of frmJyukeizu)(Sub(tree)
+                                                  TestApp.OnDialog(Of Form)(Sub(preview)
+                                                                                page = New Drawing.Bitmap(TestApp.AllControls(preview).OfType(Of PictureBox)().Single().Image)
+                                                                                preview.Close()
+                                                                            End Sub, Function(f) f.Text = "印刷プレビュー")
+                                                  tree.btnPrint.PerformClick()
+                                                  tree.BtnClose.PerformClick()
+                                              End Sub)
+            TestApp.Raise(frm, "spdIcd10_ButtonClicked", New FarPoint.Win.Spread.EditorNotifyEventArgs(0, 6))
+        End Using
+        Assert.True(page.Width > page.Height)
+        Assert.Contains(Enumerable.Range(0, page.Width \ 4).SelectMany(Function(x) Enumerable.Range(0, page.Height \ 4).Select(Function(y) page.GetPixel(x * 4, y * 4))), Function(c) c.R < 128)
+    End Sub
+
 End Class
