@@ -322,6 +322,7 @@ Namespace Global.FarPoint.Win.Spread
             If tt IsNot Nothing AndAlso (tt.ReadOnly OrElse tt.Static) Then e.Cancel = True : Return
             If TypeOf s.EffectiveCellType(e.RowIndex, e.ColumnIndex) Is ButtonCellType Then e.Cancel = True : Return
             _pushedRow = -1
+            s.SetActiveFromGrid(e.RowIndex, e.ColumnIndex)
             RaiseEvent EditModeOn(Me, EventArgs.Empty)
         End Sub
 

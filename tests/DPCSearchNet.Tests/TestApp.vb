@@ -120,13 +120,15 @@ Public Module TestApp
         End Try
     End Sub
 
-    ''' <summary>Types a value into a grid cell and commits it, as the user does.</summary>
+    ''' <summary>Types a value into a grid cell and commits it, as the user does: through the grid's own edit start.</summary>
     Public Sub TypeInto(ByVal form As Object, ByVal grid As String, ByVal row As Integer, ByVal col As Integer, ByVal text As String)
         Dim spd = DirectCast(form.GetType().GetField("_" & grid, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(form), FarPoint.Win.Spread.FpSpread)
-        spd.ActiveSheet.Cells(row, col).Value = text
-        spd.ActiveSheet.ActiveRowIndex = row
-        spd.ActiveSheet.ActiveColumnIndex = col
-        Raise(form, grid & "_Change", New FarPoint.Win.Spread.ChangeEventArgs(row, col))
+        Dim dgv = spd.Controls.OfType(Of DataGridView)().Single()
+        dgv.CurrentCell = dgv(col, row)
+        dgv.BeginEdit(False)
+        dgv.EditingControl.Text = text
+        dgv.EndEdit()
+        Assert.DoesNotContain(Messages, Function(m) m.StartsWith("予期せぬエラー"))
     End Sub
 
 End Module
