@@ -18,7 +18,7 @@ Public Class MST04_ICD10DA
             SQL.Append(" WHERE ")
             SQL.Append(" ICD10CD = " & MdbAccess.SqlChar(ICD10CD.ToString))
             SQL.Append(" OR ")
-            SQL.Append(" ICD10CD = " & MdbAccess.SqlChar(Mid(ICD10CD.ToString, 1, Len(ICD10CD.ToString) - 1) & "$"))
+            SQL.Append(" ICD10CD = " & MdbAccess.SqlChar(Mid(ICD10CD.ToString, 1, Math.Max(Len(ICD10CD.ToString) - 1, 0)) & "$"))
             SQL.Append(" OR ")
             SQL.Append(" ICD10CD = " & MdbAccess.SqlChar(ICD10CD.ToString & "$"))
             ' The three-character '$' form is added only for five-character codes.
