@@ -278,6 +278,8 @@ Public Class frmHelp
             p.Start()
         Catch ex As Exception
             MsgUtility.ShowErrMessage(Me, "予期せぬエラーが発生しました" & vbCrLf & ex.ToString, Me.Text & " " & System.Reflection.MethodBase.GetCurrentMethod.Name)
+        Finally
+            p.Dispose()
         End Try
     End Sub
 
