@@ -609,7 +609,7 @@ Partial Class frmICD10Dispose1
         Me.FpSpread5.Name = "FpSpread5"
         Me.FpSpread5.RetainSelectionBlock = False
         Me.FpSpread5.RowSplitBoxPolicy = FarPoint.Win.Spread.SplitBoxPolicy.Never
-        Me.FpSpread5.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.spdIcd10Dispose1_Sheet1})
+        Me.FpSpread5.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {New FarPoint.Win.Spread.SheetView})
         Me.FpSpread5.Size = New System.Drawing.Size(980, 282)
         Me.FpSpread5.Skin = FarPoint.Win.Spread.DefaultSpreadSkins.Classic
         Me.FpSpread5.TabIndex = 754
