@@ -469,7 +469,7 @@ Partial Public Class frmJyukeizu
                         ' previous row.
                         If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 13).Value = "0" Then
                             Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 15).Value = "なし"
-                        ElseIf hiritsu_Int > 0 And Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int - 1, 37).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 1).Value Then
+                        ElseIf hiritsu_Int > 0 AndAlso Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int - 1, 37).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 1).Value Then
                             Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int - 1, 15).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 25).Value
                             Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 15).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 25).Value
                         Else
@@ -491,7 +491,7 @@ Partial Public Class frmJyukeizu
 
                         If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 14).Value = "0" Then
                             Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 21).Value = "なし"
-                        ElseIf hiritsu_Int > 0 And Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int - 1, 37).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 1).Value Then
+                        ElseIf hiritsu_Int > 0 AndAlso Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int - 1, 37).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 1).Value Then
                             Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int - 1, 21).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 26).Value
                             Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 21).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 26).Value
                         Else
@@ -1249,7 +1249,7 @@ Partial Public Class frmJyukeizu
 
             ' A single row with none of these flags set gets "└" in column 36 as the only
             ' connector.
-            If Me.spdJyukeizu_Sheet1.RowCount = 1 AndAlso Not boolNyuin AndAlso Not boolNenrei AndAlso Not boolOpe AndAlso Not boolDisp1 AndAlso Not boolFuku Then
+            If Me.spdJyukeizu_Sheet1.RowCount = 1 AndAlso Not boolNyuin AndAlso Not boolNenrei AndAlso Not boolOpe AndAlso Not boolDisp1 AndAlso Not boolDisp2 AndAlso Not boolFuku Then
                 Me.spdJyukeizu_Sheet1.Cells(Me.spdJyukeizu_Sheet1.RowCount - 1, 36).Value = add_Str5
             End If
 
