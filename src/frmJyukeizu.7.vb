@@ -1331,7 +1331,7 @@ Partial Public Class frmJyukeizu
             Loop
 
             '1行の時、分岐項目がすべて無ければ終了判定をマーク
-            If Me.spdJyukeizu_Sheet1.RowCount = 1 AndAlso Not SF AndAlso Not SB1 AndAlso Not DS1 AndAlso Not DS2 AndAlso Not JS1 Then
+            If Me.spdJyukeizu_Sheet1.RowCount = 1 AndAlso Not SF AndAlso Not SB1 AndAlso Not DS1 AndAlso Not DS2 AndAlso Not FB1 AndAlso Not JS1 Then
                 ' A single row with none of these flags has its end marker set to └.
                 Me.spdJyukeizu_Sheet1.Cells(Me.spdJyukeizu_Sheet1.RowCount - 1, 36).Value = Kigo_Hyoji3
             End If
