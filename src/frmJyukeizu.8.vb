@@ -61,18 +61,21 @@ Partial Public Class frmJyukeizu
             ' One connection serves all four queries and is closed before any grid is filled.
             cn = MdbAccess.CreateConnection()
 
-            'コネクションオープン
-            cn.Open()
+            Try
+                'コネクションオープン
+                cn.Open()
 
-            '点数マスタより提供情報が利用可能の点数セットの入院期間別の点数、該当する傷病名一覧を取得する
-            ds6 = mst6.GetShikkanListData(mst6VO, cn)
-            ds7 = mst7.GetShikkanListData(mst7VO, cn)
-            ds8 = mst8.GetShikkanListData(mst8VO, cn)
-            ds9 = mst9.GetShikkanListData(mst9VO, cn)
+                '点数マスタより提供情報が利用可能の点数セットの入院期間別の点数、該当する傷病名一覧を取得する
+                ds6 = mst6.GetShikkanListData(mst6VO, cn)
+                ds7 = mst7.GetShikkanListData(mst7VO, cn)
+                ds8 = mst8.GetShikkanListData(mst8VO, cn)
+                ds9 = mst9.GetShikkanListData(mst9VO, cn)
 
-            'コネクションクローズ
-            cn.Close()
-            cn.Dispose()
+            Finally
+                'コネクションクローズ
+                cn.Close()
+                cn.Dispose()
+            End Try
 
             '取得した処置データをシートに表示する
             If ds6.Rows.Count > 0 Then
