@@ -495,7 +495,13 @@ Partial Public Class frmJyukeizu
 
             Try
                 Dim blnResult As Boolean = spdExcelWork.SaveExcel(excelName, FarPoint.Win.Spread.Model.IncludeHeaders.None)
-                MsgUtility.ShowInfoMessage(Me, "ファイルを出力しました" & vbCrLf & excelName & "", "出力完了メッセージ")
+                If blnResult Then
+                    MsgUtility.ShowInfoMessage(Me, "ファイルを出力しました" & vbCrLf & excelName & "", "出力完了メッセージ")
+                Else
+                    MsgUtility.ShowErrMessage(Me, "ファイルの保存に失敗しました。" & vbCrLf & vbCrLf & _
+                                    "ファイルが開かれていないか確認してください。", _
+                                    "Excelファイル出力エラー")
+                End If
             Catch ex As Exception
                 MsgUtility.ShowErrMessage(Me, "ファイルの保存に失敗しました。" & vbCrLf & "(" & ex.Message & ")" & vbCrLf & vbCrLf & _
                                 "ファイルが開かれていないか確認してください。", _
