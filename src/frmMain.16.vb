@@ -87,7 +87,7 @@ Partial Public Class frmMain
 
                         ' This is a substring test, so one cell can hold several codes in a single
                         ' string. For example, the code "AB" is found in the cell text "XX,AB".
-                        If strSaikohiCodes.Contains(strSaikohiCode) Then
+                        If strSaikohiCodes IsNot Nothing AndAlso strSaikohiCodes.Contains(strSaikohiCode) Then
                             spdOpe_Sheet1.Cells(iRow, 2).ForeColor = spdSaikohiForeColor
                         Else
                             spdOpe_Sheet1.Cells(iRow, 2).ResetForeColor()
@@ -111,7 +111,7 @@ Partial Public Class frmMain
                     Else
                         Dim strSaikohiCodes As String = spdDispose1_Sheet1.Cells(iRow, 5).Value
 
-                        If strSaikohiCodes.Contains(strSaikohiCode) Then
+                        If strSaikohiCodes IsNot Nothing AndAlso strSaikohiCodes.Contains(strSaikohiCode) Then
                             spdDispose1_Sheet1.Cells(iRow, 2).ForeColor = spdSaikohiForeColor
                         Else
                             spdDispose1_Sheet1.Cells(iRow, 2).ResetForeColor()
@@ -136,7 +136,7 @@ Partial Public Class frmMain
                     Else
                         Dim strSaikohiCodes As String = spdDispose2_Sheet1.Cells(iRow, 5).Value
 
-                        If strSaikohiCodes.Contains(strSaikohiCode) Then
+                        If strSaikohiCodes IsNot Nothing AndAlso strSaikohiCodes.Contains(strSaikohiCode) Then
                             spdDispose2_Sheet1.Cells(iRow, 2).ForeColor = spdSaikohiForeColor
                         Else
                             spdDispose2_Sheet1.Cells(iRow, 2).ResetForeColor()
