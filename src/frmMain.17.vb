@@ -32,6 +32,7 @@ Partial Public Class frmMain
             ' row to a group code, then keep the top row per diagnosis in the result sheet. Catch
             ' only rethrows with Throw, which keeps the original stack trace; rows already written
             ' to the result sheet stay there.
+            Dim cn As OleDbConnection = Nothing
             Try
 
                 'リザルトスプレッドクリア
@@ -60,7 +61,7 @@ Partial Public Class frmMain
                 spdWork_Sheet1.RowCount = 0
                 ' One connection serves every query in both passes, so it stays open until the
                 ' second pass ends.
-                Dim cn As OleDbConnection = New OleDbConnection(wk_ConnectionString)
+                cn = New OleDbConnection(wk_ConnectionString)
                 cn.Open()
 
                 For Each wModel As MainHanteiWorkModel In HanteiWork
@@ -287,35 +288,37 @@ Partial Public Class frmMain
 
 
                 Dim wkGamenIcd10 As String
-                wkGamenIcd10 = CType(spdWork_Sheet1.Cells(0, 1).Value, String)
-                Dim wkRowFrom As Integer
-                Dim wkRowCount As Integer
+                If spdWork_Sheet1.RowCount > 0 Then
+                    wkGamenIcd10 = CType(spdWork_Sheet1.Cells(0, 1).Value, String)
+                    Dim wkRowFrom As Integer
+                    Dim wkRowCount As Integer
 
-                wkRowFrom = 0
-                wkRowCount = 1
-                Dim row As Integer
+                    wkRowFrom = 0
+                    wkRowCount = 1
+                    Dim row As Integer
 
-                ' Groups runs of consecutive rows that share the column 1 value. Equal values that
-                ' are not next to each other form separate groups.
-                For row = 1 To spdWork_Sheet1.RowCount - 1
-                    If Not wkGamenIcd10 = spdWork_Sheet1.Cells(row, 1).Value Then
-                        '前回とキーが違う場合 ソート
-                        spdWork_Sheet1.SortRows(wkRowFrom, wkRowCount, wkSortKey)
-                        spdWork_Sheet1.Cells(wkRowFrom, 60).Value = "1"
+                    ' Groups runs of consecutive rows that share the column 1 value. Equal values that
+                    ' are not next to each other form separate groups.
+                    For row = 1 To spdWork_Sheet1.RowCount - 1
+                        If Not wkGamenIcd10 = spdWork_Sheet1.Cells(row, 1).Value Then
+                            '前回とキーが違う場合 ソート
+                            spdWork_Sheet1.SortRows(wkRowFrom, wkRowCount, wkSortKey)
+                            spdWork_Sheet1.Cells(wkRowFrom, 60).Value = "1"
 
-                        wkGamenIcd10 = CType(spdWork_Sheet1.Cells(row, 1).Value, String)
-                        wkRowFrom = row
-                        wkRowCount = 1
-                    Else
-                        '同じ傷病名ならカウントアップ
-                        wkRowCount = wkRowCount + 1
+                            wkGamenIcd10 = CType(spdWork_Sheet1.Cells(row, 1).Value, String)
+                            wkRowFrom = row
+                            wkRowCount = 1
+                        Else
+                            '同じ傷病名ならカウントアップ
+                            wkRowCount = wkRowCount + 1
 
-                    End If
-                Next
-                ' The loop only closes a run when the key changes, so the last run is sorted and
-                ' marked here.
-                spdWork_Sheet1.SortRows(wkRowFrom, wkRowCount, wkSortKey)
-                spdWork_Sheet1.Cells(wkRowFrom, 60).Value = "1"
+                        End If
+                    Next
+                    ' The loop only closes a run when the key changes, so the last run is sorted and
+                    ' marked here.
+                    spdWork_Sheet1.SortRows(wkRowFrom, wkRowCount, wkSortKey)
+                    spdWork_Sheet1.Cells(wkRowFrom, 60).Value = "1"
+                End If
 
                 '結果出力
 
@@ -368,7 +371,7 @@ Partial Public Class frmMain
             Catch ex As Exception
                 Throw
             Finally
-
+                If cn IsNot Nothing Then cn.Dispose()
             End Try
 
         End Sub
