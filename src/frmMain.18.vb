@@ -48,6 +48,7 @@ Partial Public Class frmMain
         Dim wk_Fukusyobyo As String = String.Empty
         Dim MST12_CHANGEDA As New MST12_CHANGEDA
         Dim data As New DataTable
+        Dim oleCon As OleDb.OleDbConnection = Nothing
         Try
             ' The result grid is emptied first, so an exception leaves it empty rather than partly
             ' filled.
@@ -59,7 +60,7 @@ Partial Public Class frmMain
 
             ' One connection serves every lookup in both loops. It stays open until all work rows
             ' have been matched.
-            Dim oleCon As New OleDb.OleDbConnection(wk_ConnectionString)
+            oleCon = New OleDb.OleDbConnection(wk_ConnectionString)
             oleCon.Open()
 
             For Each model As MainHanteiWorkModel In listHantei
@@ -339,29 +340,31 @@ Partial Public Class frmMain
 
             ' Rows are grouped by runs of equal column 1 values. Equal values that are not
             ' adjacent form separate groups.
-            Dim wk_Group As String = spdWork_Sheet1.Cells(0, 1).Value
-            Dim wk_index As Integer = 0
-            Dim wk_count As Integer = 1
-            For ri As Integer = 1 To spdWork_Sheet1.RowCount - 1
-                If wk_Group <> spdWork_Sheet1.Cells(ri, 1).Value Then
-                    ' Each run is sorted by column 2 in descending order, and its first row is
-                    ' marked with "1" in column 60. Only marked rows are copied to the result
-                    ' grid, so each group yields one row.
-                    spdWork_Sheet1.SortRows(wk_index, wk_count, SortOrder)
-                    spdWork_Sheet1.Cells(wk_index, 60).Value = "1"
+            If spdWork_Sheet1.RowCount > 0 Then
+                Dim wk_Group As String = spdWork_Sheet1.Cells(0, 1).Value
+                Dim wk_index As Integer = 0
+                Dim wk_count As Integer = 1
+                For ri As Integer = 1 To spdWork_Sheet1.RowCount - 1
+                    If wk_Group <> spdWork_Sheet1.Cells(ri, 1).Value Then
+                        ' Each run is sorted by column 2 in descending order, and its first row is
+                        ' marked with "1" in column 60. Only marked rows are copied to the result
+                        ' grid, so each group yields one row.
+                        spdWork_Sheet1.SortRows(wk_index, wk_count, SortOrder)
+                        spdWork_Sheet1.Cells(wk_index, 60).Value = "1"
 
-                    wk_Group = spdWork_Sheet1.Cells(ri, 1).Value
-                    wk_index = ri
-                    wk_count = 1
-                Else
-                    wk_count += 1
-                End If
-            Next
+                        wk_Group = spdWork_Sheet1.Cells(ri, 1).Value
+                        wk_index = ri
+                        wk_count = 1
+                    Else
+                        wk_count += 1
+                    End If
+                Next
 
-            ' The loop closes a run only when the value changes, so the last run is sorted and
-            ' marked here.
-            spdWork_Sheet1.SortRows(wk_index, wk_count, SortOrder)
-            spdWork_Sheet1.Cells(wk_index, 60).Value = "1"
+                ' The loop closes a run only when the value changes, so the last run is sorted and
+                ' marked here.
+                spdWork_Sheet1.SortRows(wk_index, wk_count, SortOrder)
+                spdWork_Sheet1.Cells(wk_index, 60).Value = "1"
+            End If
 
             Dim wk_SPDindex As Integer = 0
             ' Work columns 1 to 17 map to the same result columns, 54 to 56 map to 19 to 21, and
@@ -401,6 +404,9 @@ Partial Public Class frmMain
             ' Throw without an argument keeps the original stack trace for the caller.
             Throw
         Finally
+            If oleCon IsNot Nothing Then
+                oleCon.Dispose()
+            End If
         End Try
 
     End Sub
