@@ -33,6 +33,7 @@ Partial Public Class frmMain : Inherits DPCSearchNet.BaseForm
                                    ByVal wk_ChildPugh As String,
                                    ByVal wk_ConnectionString As String,
                                    ByRef rtnspdMain_Sheet1 As FarPoint.Win.Spread.SheetView)
+        Dim dbConnection As OleDbConnection = Nothing
         Try
             Dim wkMainHanteiWorkModelList As List(Of MainHanteiWorkModel)
             ' The caller's sheet is cleared first, so rows from an earlier run never mix with this
@@ -56,7 +57,7 @@ Partial Public Class frmMain : Inherits DPCSearchNet.BaseForm
             spdWork_Sheet1.RowCount = 0
             ' One connection is opened for the whole run and shared by every lookup in both
             ' passes. It is closed after the second pass.
-            Dim dbConnection As OleDbConnection = New OleDbConnection(wk_ConnectionString)
+            dbConnection = New OleDbConnection(wk_ConnectionString)
             dbConnection.Open()
             ' Each work model is one diagnosis with its MDC, KCD, procedure codes and
             ' accompanying-disease codes already set.
@@ -330,28 +331,30 @@ Partial Public Class frmMain : Inherits DPCSearchNet.BaseForm
             ' flagged is the group's first row after sorting.
             sortinfo1(0) = New FarPoint.Win.Spread.SortInfo(2, False)
             Dim dpc_temp As String
-            dpc_temp = spdWork_Sheet1.Cells(0, 1).Value
-            Dim i_start_work As Integer = 0
-            Dim i_count_work As Integer = 1
-            ' A group is a run of adjacent rows with the same column 1 value. Rows are not sorted
-            ' by column 1 first, so two separated runs with the same value each get their own "1"
-            ' flag.
-            For i As Integer = 1 To spdWork_Sheet1.RowCount - 1
-                If dpc_temp <> spdWork_Sheet1.Cells(i, 1).Value Then
-                    'ソートする
-                    spdWork_Sheet1.SortRows(i_start_work, i_count_work, sortinfo1)
-                    spdWork_Sheet1.Cells(i_start_work, 60).Value = "1" '番号１を付与
-                    dpc_temp = spdWork_Sheet1.Cells(i, 1).Value
-                    i_start_work = i
-                    i_count_work = 1
-                Else
-                    i_count_work = i_count_work + 1
-                End If
-            Next
-            ' The loop flags a group only when the next one starts, so the last group is sorted
-            ' and flagged here.
-            spdWork_Sheet1.SortRows(i_start_work, i_count_work, sortinfo1)
-            spdWork_Sheet1.Cells(i_start_work, 60).Value = "1" '番号１を付与
+            If spdWork_Sheet1.RowCount > 0 Then
+                dpc_temp = spdWork_Sheet1.Cells(0, 1).Value
+                Dim i_start_work As Integer = 0
+                Dim i_count_work As Integer = 1
+                ' A group is a run of adjacent rows with the same column 1 value. Rows are not sorted
+                ' by column 1 first, so two separated runs with the same value each get their own "1"
+                ' flag.
+                For i As Integer = 1 To spdWork_Sheet1.RowCount - 1
+                    If dpc_temp <> spdWork_Sheet1.Cells(i, 1).Value Then
+                        'ソートする
+                        spdWork_Sheet1.SortRows(i_start_work, i_count_work, sortinfo1)
+                        spdWork_Sheet1.Cells(i_start_work, 60).Value = "1" '番号１を付与
+                        dpc_temp = spdWork_Sheet1.Cells(i, 1).Value
+                        i_start_work = i
+                        i_count_work = 1
+                    Else
+                        i_count_work = i_count_work + 1
+                    End If
+                Next
+                ' The loop flags a group only when the next one starts, so the last group is sorted
+                ' and flagged here.
+                spdWork_Sheet1.SortRows(i_start_work, i_count_work, sortinfo1)
+                spdWork_Sheet1.Cells(i_start_work, 60).Value = "1" '番号１を付与
+            End If
 
             Dim work_RowNo As Integer = 0
             For i As Integer = 0 To spdWork_Sheet1.RowCount - 1
@@ -389,6 +392,9 @@ Partial Public Class frmMain : Inherits DPCSearchNet.BaseForm
             ' Throw without an argument rethrows with the original stack trace.
             Throw
         Finally
+            If dbConnection IsNot Nothing Then
+                dbConnection.Dispose()
+            End If
         End Try
 
     End Sub
