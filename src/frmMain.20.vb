@@ -36,6 +36,7 @@ Partial Public Class frmMain
         ' Fills the 2022 candidate DPC codes into rtnspdMain_Sheet1. Work rows go to
         ' spdWork_Sheet1 first, are looked up in the database, and are sorted in groups. Only the
         ' first row of each group is copied out. Any exception is rethrown to the caller.
+        Dim dbMain As OleDb.OleDbConnection = Nothing
         Try
             ' The output is cleared first and rows are only added at the end, so if any step fails
             ' the caller gets an empty sheet rather than a partial one.
@@ -61,9 +62,9 @@ Partial Public Class frmMain
             ' from the last run must be removed here.
             spdWork_Sheet1.RowCount = 0
 
-            ' One connection serves every lookup in both loops below. It is closed only after the
-            ' last GetDpcHanteiData call.
-            Dim dbMain As New OleDb.OleDbConnection(wk_ConnectionString)
+            ' One connection serves every lookup in both loops below. It is closed after the
+            ' last GetDpcHanteiData call, or in Finally if a step fails.
+            dbMain = New OleDb.OleDbConnection(wk_ConnectionString)
             'ＤＢコネクション接続
             dbMain.Open()
 
@@ -459,32 +460,34 @@ Partial Public Class frmMain
             ' Grouping is a control break on column 1. Only runs of consecutive rows with the same
             ' value form a group. If the same key appears again after a different key, it forms a
             ' separate group.
-            Dim strBefor As String = spdWork_Sheet1.Cells(0, 1).Value
-            Dim datBefor As Integer = 0
-            ' datHantei is the number of rows in the current run. datBefor is the first row of
-            ' that run.
-            Dim datHantei As Integer = 1
+            If spdWork_Sheet1.RowCount > 0 Then
+                Dim strBefor As String = spdWork_Sheet1.Cells(0, 1).Value
+                Dim datBefor As Integer = 0
+                ' datHantei is the number of rows in the current run. datBefor is the first row of
+                ' that run.
+                Dim datHantei As Integer = 1
 
-            For i As Integer = 1 To spdWork_Sheet1.RowCount - 1
-                If strBefor <> spdWork_Sheet1.Cells(i, 1).Value Then
-                    'キーブレイク
+                For i As Integer = 1 To spdWork_Sheet1.RowCount - 1
+                    If strBefor <> spdWork_Sheet1.Cells(i, 1).Value Then
+                        'キーブレイク
 
-                    'ブレイクまでの行をソート
+                        'ブレイクまでの行をソート
 
-                    spdWork_Sheet1.SortRows(datBefor, datHantei, SortColumn2)
-                    'フラグを入れる
-                    spdWork_Sheet1.Cells(datBefor, 60).Value = "1"
-                    strBefor = spdWork_Sheet1.Cells(i, 1).Value
-                    datBefor = i
-                    datHantei = 1
-                Else
-                    datHantei = datHantei + 1
-                End If
-            Next
+                        spdWork_Sheet1.SortRows(datBefor, datHantei, SortColumn2)
+                        'フラグを入れる
+                        spdWork_Sheet1.Cells(datBefor, 60).Value = "1"
+                        strBefor = spdWork_Sheet1.Cells(i, 1).Value
+                        datBefor = i
+                        datHantei = 1
+                    Else
+                        datHantei = datHantei + 1
+                    End If
+                Next
 
-            ' The last run has no key break after it, so it is sorted and marked here.
-            spdWork_Sheet1.SortRows(datBefor, datHantei, SortColumn2)
-            spdWork_Sheet1.Cells(datBefor, 60).Value = "1"
+                ' The last run has no key break after it, so it is sorted and marked here.
+                spdWork_Sheet1.SortRows(datBefor, datHantei, SortColumn2)
+                spdWork_Sheet1.Cells(datBefor, 60).Value = "1"
+            End If
 
             Dim j As Integer = 0
 
@@ -537,6 +540,9 @@ Partial Public Class frmMain
             ' Throw on its own keeps the original stack trace for the caller.
             Throw
         Finally
+            If dbMain IsNot Nothing Then
+                dbMain.Dispose()
+            End If
         End Try
 
 
