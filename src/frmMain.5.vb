@@ -336,8 +336,7 @@ Partial Public Class frmMain
                         Me.spdMain_Sheet1.Cells(rowCount, 25).Value = Me.spdWork_Sheet1.Cells(RowNo, 21).Value
 
                         If saikohiCd = Me.spdMain_Sheet1.Cells(rowCount, 1).Value Then
-                            ' The highlight colour differs between branches: spdSaikohiColor here,
-                            ' SpdUtility.SpdSelectRowColor in the unfiltered branch.
+                            ' Both branches highlight the key entry row with spdSaikohiColor.
                             Me.spdMain_Sheet1.Cells(rowCount, 0, rowCount, 25).BackColor = spdSaikohiColor
                         End If
 
@@ -381,7 +380,7 @@ Partial Public Class frmMain
                     Me.spdMain_Sheet1.Cells(rowCount, 25).Value = Me.spdWork_Sheet1.Cells(RowNo, 21).Value
 
                     If saikohiCd = Me.spdMain_Sheet1.Cells(rowCount, 1).Value Then
-                        Me.spdMain_Sheet1.Cells(rowCount, 0, rowCount, 25).BackColor = SpdUtility.SpdSelectRowColor
+                        Me.spdMain_Sheet1.Cells(rowCount, 0, rowCount, 25).BackColor = spdSaikohiColor
                     End If
 
                     Dim totalCd As Decimal = CDec(Me.spdWork_Sheet1.Cells(RowNo, 16).Value)
