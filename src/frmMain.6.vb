@@ -480,6 +480,7 @@ Partial Public Class frmMain
                 Dim tmp_MDBPw As String = GlobalInfo.MDBPW
                 Dim tgtMdbName As String = String.Empty
                 Dim findFg As Boolean = False
+                Dim tmp_Index As Integer = cmbChangeMDB.SelectedIndex
                 ' Setting SelectedIndex moves the visible combo selection through every entry. On
                 ' a match the loop stops with the combo left on that database. If nothing matches,
                 ' the selection is cleared below.
@@ -499,6 +500,12 @@ Partial Public Class frmMain
                     MdbAccess.setDataSource()
                     '有効期間の取得
                     If getMdbKikan() = False Then
+                        cmbChangeMDB.SelectedIndex = tmp_Index
+                        GlobalInfo.MdbFullPath = tmp_MdbFullPath
+                        GlobalInfo.MdbName = tmp_MdbName
+                        GlobalInfo.MDBPW = tmp_MDBPw
+                        MdbAccess.setDataSource()
+                        getMdbKikan()
                         Exit Sub
                     End If
                     ' The search ends at the first database whose period contains the discharge
