@@ -110,333 +110,337 @@ Partial Public Class frmMain
             ' closed only after the second loop.
             cnHantei = MdbAccess.CreateConnection
             cnHantei.Open()
+            Try
 
-            For Each hantei In listHanteiWork
+                For Each hantei In listHanteiWork
 
-                txt5_Ope2 = hantei.GAMEN_ICD10CD
-                txt5_Ope3 = hantei.GAMEN_MDC
-                txt5_Ope4 = hantei.GAMEN_MDCBUNRUICD
-                txt5_Ope5 = hantei.GAMEN_KCD
-                txt5_Sokusu = hantei.GAMEN_SOKUSU
-                txt5_Dis11 = hantei.GAMEN_DISPOSE1CD
-                txt5_Dis21 = hantei.GAMEN_DISPOSE2CD
-                txt5_Dis22 = hantei.GAMEN_FUKUSYOBYOICD10
+                    txt5_Ope2 = hantei.GAMEN_ICD10CD
+                    txt5_Ope3 = hantei.GAMEN_MDC
+                    txt5_Ope4 = hantei.GAMEN_MDCBUNRUICD
+                    txt5_Ope5 = hantei.GAMEN_KCD
+                    txt5_Sokusu = hantei.GAMEN_SOKUSU
+                    txt5_Dis11 = hantei.GAMEN_DISPOSE1CD
+                    txt5_Dis21 = hantei.GAMEN_DISPOSE2CD
+                    txt5_Dis22 = hantei.GAMEN_FUKUSYOBYOICD10
 
-                '項目「年齢等」マスタ参照
-                Dim mst5_NenreiTou As New MST05_NENREITOUModel
+                    '項目「年齢等」マスタ参照
+                    Dim mst5_NenreiTou As New MST05_NENREITOUModel
 
-                mst5_NenreiTou = getDpcHantei_Nenrei(txt5_Ope3, txt5_Ope4, txt5_Age, txt5_OpeSeibetu, txt5_Weight, txt5_NenreiGetsuRei, txt5_Jcs, txt5_GafWeekWithDays, txt5_Burnx, txt5_Suien1, txt5_Suien2, cnHantei)
+                    mst5_NenreiTou = getDpcHantei_Nenrei(txt5_Ope3, txt5_Ope4, txt5_Age, txt5_OpeSeibetu, txt5_Weight, txt5_NenreiGetsuRei, txt5_Jcs, txt5_GafWeekWithDays, txt5_Burnx, txt5_Suien1, txt5_Suien2, cnHantei)
 
-                ' These are string comparisons. They follow year order only while version texts
-                ' are four-digit years.
-                If Me.txtMDBVersion.Text >= "2016" AndAlso Me.txtMDBVersion.Text < "2024" Then
-                    ' For MDC 01/0060 in versions 2016 to 2023, the master lookup result is
-                    ' replaced. Stroke state "1" gives 2 or 3, and any other state, including
-                    ' empty, gives 0 or 1. The split is JCS below 10 versus 10 and above. Val
-                    ' returns 0 for empty or non-numeric text, so such a JCS counts as below 10.
-                    If txt5_Ope3 = "01" AndAlso txt5_Ope4 = "0060" Then
-                        Select Case Me.txtNosoccyuHasyo.Text
-                            Case "1"
-                                If Val(txt5_Jcs) < 10 Then
-                                    mst5_NenreiTou.RtnValue = "2"
-                                Else
-                                    mst5_NenreiTou.RtnValue = "3"
-                                End If
-                            Case "2"
-                                If Val(txt5_Jcs) < 10 Then
-                                    mst5_NenreiTou.RtnValue = "0"
-                                Else
-                                    mst5_NenreiTou.RtnValue = "1"
-                                End If
-                            Case "3"
-                                If Val(txt5_Jcs) < 10 Then
-                                    mst5_NenreiTou.RtnValue = "0"
-                                Else
-                                    mst5_NenreiTou.RtnValue = "1"
-                                End If
-                            Case Else
-                                If Val(txt5_Jcs) < 10 Then
-                                    mst5_NenreiTou.RtnValue = "0"
-                                Else
-                                    mst5_NenreiTou.RtnValue = "1"
-                                End If
-                        End Select
+                    ' These are string comparisons. They follow year order only while version texts
+                    ' are four-digit years.
+                    If Me.txtMDBVersion.Text >= "2016" AndAlso Me.txtMDBVersion.Text < "2024" Then
+                        ' For MDC 01/0060 in versions 2016 to 2023, the master lookup result is
+                        ' replaced. Stroke state "1" gives 2 or 3, and any other state, including
+                        ' empty, gives 0 or 1. The split is JCS below 10 versus 10 and above. Val
+                        ' returns 0 for empty or non-numeric text, so such a JCS counts as below 10.
+                        If txt5_Ope3 = "01" AndAlso txt5_Ope4 = "0060" Then
+                            Select Case Me.txtNosoccyuHasyo.Text
+                                Case "1"
+                                    If Val(txt5_Jcs) < 10 Then
+                                        mst5_NenreiTou.RtnValue = "2"
+                                    Else
+                                        mst5_NenreiTou.RtnValue = "3"
+                                    End If
+                                Case "2"
+                                    If Val(txt5_Jcs) < 10 Then
+                                        mst5_NenreiTou.RtnValue = "0"
+                                    Else
+                                        mst5_NenreiTou.RtnValue = "1"
+                                    End If
+                                Case "3"
+                                    If Val(txt5_Jcs) < 10 Then
+                                        mst5_NenreiTou.RtnValue = "0"
+                                    Else
+                                        mst5_NenreiTou.RtnValue = "1"
+                                    End If
+                                Case Else
+                                    If Val(txt5_Jcs) < 10 Then
+                                        mst5_NenreiTou.RtnValue = "0"
+                                    Else
+                                        mst5_NenreiTou.RtnValue = "1"
+                                    End If
+                            End Select
+                        End If
                     End If
-                End If
 
 
-                ' Each pattern produces the cross product of these three lists as grid rows. For
-                ' example, 2 × 3 × 1 gives 6 rows. If any list is empty, that pattern adds no
-                ' rows.
-                Dim listMST6_OPE As List(Of MST06_OPEModel) = getDpcHantei_Ope(txt5_Ope3, txt5_Ope4, txt5_Ope5, listOpe, cnHantei)
-                Dim listMST7_DISPOSE1 As List(Of MST07_DISPOSE1Model) = getDpcHantei_Dispose1(txt5_Ope3, txt5_Ope4, txt5_Dis11, listDispose1, cnHantei)
-                Dim listMST8_DISPOSE2 As List(Of MST08_DISPOSE2Model) = getDpcHantei_Dispose2(txt5_Ope3, txt5_Ope4, txt5_Dis21, listDispose2, cnHantei)
+                    ' Each pattern produces the cross product of these three lists as grid rows. For
+                    ' example, 2 × 3 × 1 gives 6 rows. If any list is empty, that pattern adds no
+                    ' rows.
+                    Dim listMST6_OPE As List(Of MST06_OPEModel) = getDpcHantei_Ope(txt5_Ope3, txt5_Ope4, txt5_Ope5, listOpe, cnHantei)
+                    Dim listMST7_DISPOSE1 As List(Of MST07_DISPOSE1Model) = getDpcHantei_Dispose1(txt5_Ope3, txt5_Ope4, txt5_Dis11, listDispose1, cnHantei)
+                    Dim listMST8_DISPOSE2 As List(Of MST08_DISPOSE2Model) = getDpcHantei_Dispose2(txt5_Ope3, txt5_Ope4, txt5_Dis21, listDispose2, cnHantei)
 
-                '項目「副傷病」マスタ参照
-                Dim mst9_FukusyobyO As New MST09_FUKUSYOBYOModel
-                If txt5_Dis22 <> String.Empty Then
-                    ' A trailing Chr(36) ('$') is stripped before the lookup. The stripped value
-                    ' is also what column 29 shows.
-                    If Mid(txt5_Dis22.ToString, Len(txt5_Dis22.ToString), 1) = Chr(36) Then
-                        txt5_Dis22 = Mid(txt5_Dis22.ToString, 1, Len(txt5_Dis22.ToString) - 1)
+                    '項目「副傷病」マスタ参照
+                    Dim mst9_FukusyobyO As New MST09_FUKUSYOBYOModel
+                    If txt5_Dis22 <> String.Empty Then
+                        ' A trailing Chr(36) ('$') is stripped before the lookup. The stripped value
+                        ' is also what column 29 shows.
+                        If Mid(txt5_Dis22.ToString, Len(txt5_Dis22.ToString), 1) = Chr(36) Then
+                            txt5_Dis22 = Mid(txt5_Dis22.ToString, 1, Len(txt5_Dis22.ToString) - 1)
+                        End If
                     End If
-                End If
-                mst9_FukusyobyO = getDpcHantei_Fukusyobyo(txt5_Ope3, txt5_Ope4, txt5_Dis22, txt5_Ope5, cnHantei)
+                    mst9_FukusyobyO = getDpcHantei_Fukusyobyo(txt5_Ope3, txt5_Ope4, txt5_Dis22, txt5_Ope5, cnHantei)
 
-                '重症度.1 年齢・JCS
-                Dim mst10_Jyusyo1Jcs As New MST10_JYUSYO1JCSModel
-                mst10_Jyusyo1Jcs = getDpcHantei_Jyusyo1Jcs(txt5_Ope3, txt5_Ope4, txt5_Age, txt5_Jcs, cnHantei)
+                    '重症度.1 年齢・JCS
+                    Dim mst10_Jyusyo1Jcs As New MST10_JYUSYO1JCSModel
+                    mst10_Jyusyo1Jcs = getDpcHantei_Jyusyo1Jcs(txt5_Ope3, txt5_Ope4, txt5_Age, txt5_Jcs, cnHantei)
 
-                '重症度.2 手術・処置等
-                Dim mst10_Jyusyo2Ope As New MST10_JYUSYO2OPEModel
-                mst10_Jyusyo2Ope = getDpcHantei_Jyusyo2Ope(txt5_Ope3, txt5_Ope4, txt5_Sokusu, txt5_Dis12, cnHantei)
+                    '重症度.2 手術・処置等
+                    Dim mst10_Jyusyo2Ope As New MST10_JYUSYO2OPEModel
+                    mst10_Jyusyo2Ope = getDpcHantei_Jyusyo2Ope(txt5_Ope3, txt5_Ope4, txt5_Sokusu, txt5_Dis12, cnHantei)
 
 
-                '重症度.３
-                Dim mst10_Jyusyo3Suien As New MST10_JYUSYO3SUIENModel
-                mst10_Jyusyo3Suien = getDpcHantei_Jyusyo3Suien(txt5_Ope3, txt5_Ope4, txt5_Suien1, txt5_Suien2, cnHantei)
+                    '重症度.３
+                    Dim mst10_Jyusyo3Suien As New MST10_JYUSYO3SUIENModel
+                    mst10_Jyusyo3Suien = getDpcHantei_Jyusyo3Suien(txt5_Ope3, txt5_Ope4, txt5_Suien1, txt5_Suien2, cnHantei)
 
-                '画面項目（発症前ランキングスケール、ADROP、脳卒中発症後の状態、チャイルドプグショア分類）
-                Dim mst10_Jyusyo4RankinScale As New MST10_JYUSYO4RankinScaleModel
-                ' Below 2016 the default model stays in place, and columns 52 and 53 are never
-                ' written.
-                If txtMDBVersion.Text >= "2016" Then
-                    mst10_Jyusyo4RankinScale = getDpcHantei_Jyusyo4RankingScale(txt5_Ope3, txt5_Ope4, txt5_RankinScao, txt5_ADROP, txt5_NosoccyuHasyo, txt5_ChildPugh, cnHantei)
-                End If
+                    '画面項目（発症前ランキングスケール、ADROP、脳卒中発症後の状態、チャイルドプグショア分類）
+                    Dim mst10_Jyusyo4RankinScale As New MST10_JYUSYO4RankinScaleModel
+                    ' Below 2016 the default model stays in place, and columns 52 and 53 are never
+                    ' written.
+                    If txtMDBVersion.Text >= "2016" Then
+                        mst10_Jyusyo4RankinScale = getDpcHantei_Jyusyo4RankingScale(txt5_Ope3, txt5_Ope4, txt5_RankinScao, txt5_ADROP, txt5_NosoccyuHasyo, txt5_ChildPugh, cnHantei)
+                    End If
 
-                For Each mst5_Ope As MST06_OPEModel In listMST6_OPE
-                    For Each mst6_Dispose As MST07_DISPOSE1Model In listMST7_DISPOSE1
-                        For Each mst7_Dispose As MST08_DISPOSE2Model In listMST8_DISPOSE2
-                            'スプレッドに出力
+                    For Each mst5_Ope As MST06_OPEModel In listMST6_OPE
+                        For Each mst6_Dispose As MST07_DISPOSE1Model In listMST7_DISPOSE1
+                            For Each mst7_Dispose As MST08_DISPOSE2Model In listMST8_DISPOSE2
+                                'スプレッドに出力
 
-                            spdWork_Sheet1.RowCount = spdWork_Sheet1.RowCount + 1
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 22).Value = txt5_Ope2 'ICD10
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 23).Value = txt5_Ope3 'MDC
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 24).Value = txt5_Ope4 'MDC分類
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 25).Value = txt5_Ope5 'K Code
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 26).Value = txt5_Sokusu '測定値
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 27).Value = txt5_Dis11 '同日処置1
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 28).Value = txt5_Dis21 '非同日処置1
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 29).Value = txt5_Dis22 '副傷病
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 30).Value = mst5_Ope.OPE1_KCD 'OPE1
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 31).Value = mst5_Ope.OPE2_KCD 'OPE2
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 32).Value = mst5_Ope.OPE3_KCD 'OPE3
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 33).Value = mst5_Ope.OPE4_KCD 'OPE4
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 34).Value = mst5_Ope.OPE5_KCD 'OPE5
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 35).Value = mst6_Dispose.DISPOSECD1 '同日処置コード1
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 36).Value = mst6_Dispose.DISPOSECD2 '同日処置コード2
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 37).Value = mst7_Dispose.DISPOSECD1 '非同日処置コード1
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 38).Value = mst7_Dispose.DISPOSECD2 '非同日処置コード2
-                            ' The value written to column 39 depends on MDC and version. Before
-                            ' 2016 it comes from txtNyuin. For 04/0080, age under 15 gives "1".
-                            ' Otherwise pneumonia severity "5" gives "2" from 2024 on, or "1"
-                            ' before that, and any other severity gives "0". Every other MDC gets
-                            ' an empty string.
-                            If txtMDBVersion.Text < "2016" Then
-                                ikashugokyu = txtNyuin.Text
-                            ElseIf txt5_Ope3 = "04" AndAlso txt5_Ope4 = "0080" Then
-                                ' txt5_Age is already in years when chkMonth is checked. CType
-                                ' throws if the age text is empty or not numeric.
-                                If CType(txt5_Age, Double) < 15 Then
-                                    ikashugokyu = "1"
+                                spdWork_Sheet1.RowCount = spdWork_Sheet1.RowCount + 1
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 22).Value = txt5_Ope2 'ICD10
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 23).Value = txt5_Ope3 'MDC
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 24).Value = txt5_Ope4 'MDC分類
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 25).Value = txt5_Ope5 'K Code
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 26).Value = txt5_Sokusu '測定値
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 27).Value = txt5_Dis11 '同日処置1
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 28).Value = txt5_Dis21 '非同日処置1
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 29).Value = txt5_Dis22 '副傷病
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 30).Value = mst5_Ope.OPE1_KCD 'OPE1
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 31).Value = mst5_Ope.OPE2_KCD 'OPE2
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 32).Value = mst5_Ope.OPE3_KCD 'OPE3
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 33).Value = mst5_Ope.OPE4_KCD 'OPE4
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 34).Value = mst5_Ope.OPE5_KCD 'OPE5
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 35).Value = mst6_Dispose.DISPOSECD1 '同日処置コード1
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 36).Value = mst6_Dispose.DISPOSECD2 '同日処置コード2
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 37).Value = mst7_Dispose.DISPOSECD1 '非同日処置コード1
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 38).Value = mst7_Dispose.DISPOSECD2 '非同日処置コード2
+                                ' The value written to column 39 depends on MDC and version. Before
+                                ' 2016 it comes from txtNyuin. For 04/0080, age under 15 gives "1".
+                                ' Otherwise pneumonia severity "5" gives "2" from 2024 on, or "1"
+                                ' before that, and any other severity gives "0". Every other MDC gets
+                                ' an empty string.
+                                If txtMDBVersion.Text < "2016" Then
+                                    ikashugokyu = txtNyuin.Text
+                                ElseIf txt5_Ope3 = "04" AndAlso txt5_Ope4 = "0080" Then
+                                    ' txt5_Age is already in years when chkMonth is checked. CType
+                                    ' throws if the age text is empty or not numeric.
+                                    If CType(txt5_Age, Double) < 15 Then
+                                        ikashugokyu = "1"
+                                    Else
+                                        Select Case Me.txtHaienJyusyo8.Text
+                                            Case "5"
+                                                If txtMDBVersion.Text >= "2024" Then
+                                                    ikashugokyu = "2"
+                                                Else
+                                                    ikashugokyu = "1"
+                                                End If
+                                            Case Else
+                                                ikashugokyu = "0"
+                                        End Select
+                                    End If
+
                                 Else
-                                    Select Case Me.txtHaienJyusyo8.Text
-                                        Case "5"
-                                            If txtMDBVersion.Text >= "2024" Then
-                                                ikashugokyu = "2"
-                                            Else
-                                                ikashugokyu = "1"
-                                            End If
-                                        Case Else
-                                            ikashugokyu = "0"
-                                    End Select
+                                    ikashugokyu = String.Empty
+                                End If
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 39).Value = ikashugokyu '入院目的
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 40).Value = mst5_NenreiTou.JYOKENKBN '年齢等適用条件区分
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 41).Value = mst5_NenreiTou.RtnValue '年齢等適用分類番号
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 42).Value = mst5_Ope.RtnValue '手術適用分類番号
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 43).Value = mst6_Dispose.RtnValue '同日処置等適用分類番号
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 44).Value = mst7_Dispose.RtnValue '非同日処置等適用分類番号
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 45).Value = mst9_FukusyobyO.RtnValue '副傷病適用分類番号
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 46).Value = mst10_Jyusyo1Jcs.JYOKENKBN '重症度.1適用条件区分
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 47).Value = mst10_Jyusyo1Jcs.RtnValue '重症度.1 適用分類番号
+
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 48).Value = mst10_Jyusyo2Ope.JYOKENKBN '重症度.2適用条件区分
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 49).Value = mst10_Jyusyo2Ope.RtnValue '重症度.2 適用分類番号
+
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 50).Value = mst10_Jyusyo3Suien.JYOKENKBN '重症度.3適用条件区分
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 51).Value = mst10_Jyusyo3Suien.RtnValue '重症度.3 適用分類番号
+
+                                If txtMDBVersion.Text >= "2016" Then
+                                    spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 52).Value = mst10_Jyusyo4RankinScale.JYOKENKBN '重症度.4適用条件区分
+                                    spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 53).Value = mst10_Jyusyo4RankinScale.RtnValue '重症度.4 適用分類番号
+
                                 End If
 
-                            Else
-                                ikashugokyu = String.Empty
-                            End If
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 39).Value = ikashugokyu '入院目的
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 40).Value = mst5_NenreiTou.JYOKENKBN '年齢等適用条件区分
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 41).Value = mst5_NenreiTou.RtnValue '年齢等適用分類番号
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 42).Value = mst5_Ope.RtnValue '手術適用分類番号
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 43).Value = mst6_Dispose.RtnValue '同日処置等適用分類番号
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 44).Value = mst7_Dispose.RtnValue '非同日処置等適用分類番号
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 45).Value = mst9_FukusyobyO.RtnValue '副傷病適用分類番号
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 46).Value = mst10_Jyusyo1Jcs.JYOKENKBN '重症度.1適用条件区分
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 47).Value = mst10_Jyusyo1Jcs.RtnValue '重症度.1 適用分類番号
-
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 48).Value = mst10_Jyusyo2Ope.JYOKENKBN '重症度.2適用条件区分
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 49).Value = mst10_Jyusyo2Ope.RtnValue '重症度.2 適用分類番号
-
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 50).Value = mst10_Jyusyo3Suien.JYOKENKBN '重症度.3適用条件区分
-                            spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 51).Value = mst10_Jyusyo3Suien.RtnValue '重症度.3 適用分類番号
-
-                            If txtMDBVersion.Text >= "2016" Then
-                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 52).Value = mst10_Jyusyo4RankinScale.JYOKENKBN '重症度.4適用条件区分
-                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 53).Value = mst10_Jyusyo4RankinScale.RtnValue '重症度.4 適用分類番号
-
-                            End If
-
+                            Next
                         Next
+
                     Next
 
                 Next
 
-            Next
+                'ココから先は診断群分類名の設定
+                BarRun.Maximum = spdWork_Sheet1.RowCount
 
-            'ココから先は診断群分類名の設定
+                For cntP As Integer = 0 To spdWork_Sheet1.RowCount - 1
 
-            For cntP As Integer = 0 To spdWork_Sheet1.RowCount - 1
+                    'DPCマスタへ行き診断群分類を取得
+                    Dim dspdWork As New MST12_CHANGEModel
+                    Dim dspdWork2 As New MST12_CHANGEModel
 
-                'DPCマスタへ行き診断群分類を取得
-                Dim dspdWork As New MST12_CHANGEModel
-                Dim dspdWork2 As New MST12_CHANGEModel
-
-                With dspdWork
-                    .MDCCD = spdWork_Sheet1.Cells(cntP, 23).Value
-                    .MDCBUNRUICD = spdWork_Sheet1.Cells(cntP, 24).Value
-                    ' This repeats the rule used when the rows were written, but reads MDC from
-                    ' columns 23 and 24. The two blocks must stay in step, or column 39 and the
-                    ' lookup key disagree.
-                    If txtMDBVersion.Text < "2016" Then
-                        ikashugokyu = txtNyuin.Text
-                    ElseIf .MDCCD = "04" AndAlso .MDCBUNRUICD = "0080" Then
-                        If CType(txt5_Age, Double) < 15 Then
-                            ikashugokyu = "1"
+                    With dspdWork
+                        .MDCCD = spdWork_Sheet1.Cells(cntP, 23).Value
+                        .MDCBUNRUICD = spdWork_Sheet1.Cells(cntP, 24).Value
+                        ' This repeats the rule used when the rows were written, but reads MDC from
+                        ' columns 23 and 24. The two blocks must stay in step, or column 39 and the
+                        ' lookup key disagree.
+                        If txtMDBVersion.Text < "2016" Then
+                            ikashugokyu = txtNyuin.Text
+                        ElseIf .MDCCD = "04" AndAlso .MDCBUNRUICD = "0080" Then
+                            If CType(txt5_Age, Double) < 15 Then
+                                ikashugokyu = "1"
+                            Else
+                                Select Case Me.txtHaienJyusyo8.Text
+                                    Case "5"
+                                        If txtMDBVersion.Text >= "2024" Then
+                                            ikashugokyu = "2"
+                                        Else
+                                            ikashugokyu = "1"
+                                        End If
+                                    Case Else
+                                        ikashugokyu = "0"
+                                End Select
+                            End If
                         Else
-                            Select Case Me.txtHaienJyusyo8.Text
-                                Case "5"
-                                    If txtMDBVersion.Text >= "2024" Then
-                                        ikashugokyu = "2"
-                                    Else
-                                        ikashugokyu = "1"
-                                    End If
-                                Case Else
-                                    ikashugokyu = "0"
+                            ikashugokyu = String.Empty
+                        End If
+
+                        .BUNKI_NYUINMOKUTEKI = ikashugokyu
+                        ' Column 40 selects which age-type branch field receives column 41. A value
+                        ' not listed here leaves every age-type field unset in the lookup key.
+                        Select Case spdWork_Sheet1.Cells(cntP, 40).Value
+                            Case "1"
+                                .BUNKI_NENREITOU_NENREI = spdWork_Sheet1.Cells(cntP, 41).Value
+                            Case "6"
+                                .BUNKI_NENREITOU_GETSUREI = spdWork_Sheet1.Cells(cntP, 41).Value
+                            Case "3"
+                                .BUNKI_NENREITOU_WEIGHT = spdWork_Sheet1.Cells(cntP, 41).Value
+                            Case "2"
+                                .BUNKI_NENREITOU_JCS = spdWork_Sheet1.Cells(cntP, 41).Value
+                            Case "4"
+                                .BUNKI_NENREITOU_BURNIX = spdWork_Sheet1.Cells(cntP, 41).Value
+                            Case "5"
+                                .BUNKI_NENREITOU_GAF = spdWork_Sheet1.Cells(cntP, 41).Value
+                            Case "7"
+                                .BUNKI_NENREITOU_NINSHINSYUSU = spdWork_Sheet1.Cells(cntP, 41).Value
+                            Case "8"
+                                .BUNKI_NENREITOU_BUNBENJISYUKKETU = spdWork_Sheet1.Cells(cntP, 41).Value
+                        End Select
+
+                        .BUNKI_OPE = spdWork_Sheet1.Cells(cntP, 42).Value
+                        .BUNKI_DISPOSE1 = spdWork_Sheet1.Cells(cntP, 43).Value
+                        .BUNKI_DISPOSE2 = spdWork_Sheet1.Cells(cntP, 44).Value
+                        .BUNKI_FUKUSYOBYO = spdWork_Sheet1.Cells(cntP, 45).Value
+                        ' Column 46 selects whether the severity 1 value feeds the age branch or the
+                        ' JCS branch. Any other value leaves both unset.
+                        Select Case spdWork_Sheet1.Cells(cntP, 46).Value
+                            Case "1"
+                                .BUNKI_JYUSYONENREI = spdWork_Sheet1.Cells(cntP, 47).Value
+                            Case "2"
+                                .BUNKI_JYUSYOJCS = spdWork_Sheet1.Cells(cntP, 47).Value
+                        End Select
+
+                        ' Column 48 selects which severity 2 branch field receives column 49. Unlisted
+                        ' values set none of them.
+                        Select Case spdWork_Sheet1.Cells(cntP, 48).Value
+                            Case "7"
+                                .BUNKI_ICHIRYOSOKU = spdWork_Sheet1.Cells(cntP, 49).Value
+                            Case "6"
+                                .BUNKI_OPEKAISU = spdWork_Sheet1.Cells(cntP, 49).Value
+                            Case "4"
+                                .BUNKI_KATARYOGAN = spdWork_Sheet1.Cells(cntP, 49).Value
+                            Case "5"
+                                .BUNKI_KATARYOGAWA = spdWork_Sheet1.Cells(cntP, 49).Value
+                            Case "8"
+                                .BUNKI_RIHA = spdWork_Sheet1.Cells(cntP, 49).Value
+                            Case "13"
+                                .BUNKI_TENIN = spdWork_Sheet1.Cells(cntP, 49).Value
+                        End Select
+                        .BUNKI_SUIEN = spdWork_Sheet1.Cells(cntP, 51).Value
+
+                        If txtMDBVersion.Text >= "2016" Then
+                            Select Case spdWork_Sheet1.Cells(cntP, 52).Value
+                                Case "11"
+                                    .BUNKI_RANKINSCALE = spdWork_Sheet1.Cells(cntP, 53).Value
+                                Case "12"
+                                    .BUNKI_ADROP = spdWork_Sheet1.Cells(cntP, 53).Value
+                                Case "14"
+                                    .BUNKI_NOSOCCYUHASSYO = spdWork_Sheet1.Cells(cntP, 53).Value
+                                Case "15"
+                                    .BUNKI_CHILDPUGH = spdWork_Sheet1.Cells(cntP, 53).Value
                             End Select
                         End If
-                    Else
-                        ikashugokyu = String.Empty
-                    End If
-
-                    .BUNKI_NYUINMOKUTEKI = ikashugokyu
-                    ' Column 40 selects which age-type branch field receives column 41. A value
-                    ' not listed here leaves every age-type field unset in the lookup key.
-                    Select Case spdWork_Sheet1.Cells(cntP, 40).Value
-                        Case "1"
-                            .BUNKI_NENREITOU_NENREI = spdWork_Sheet1.Cells(cntP, 41).Value
-                        Case "6"
-                            .BUNKI_NENREITOU_GETSUREI = spdWork_Sheet1.Cells(cntP, 41).Value
-                        Case "3"
-                            .BUNKI_NENREITOU_WEIGHT = spdWork_Sheet1.Cells(cntP, 41).Value
-                        Case "2"
-                            .BUNKI_NENREITOU_JCS = spdWork_Sheet1.Cells(cntP, 41).Value
-                        Case "4"
-                            .BUNKI_NENREITOU_BURNIX = spdWork_Sheet1.Cells(cntP, 41).Value
-                        Case "5"
-                            .BUNKI_NENREITOU_GAF = spdWork_Sheet1.Cells(cntP, 41).Value
-                        Case "7"
-                            .BUNKI_NENREITOU_NINSHINSYUSU = spdWork_Sheet1.Cells(cntP, 41).Value
-                        Case "8"
-                            .BUNKI_NENREITOU_BUNBENJISYUKKETU = spdWork_Sheet1.Cells(cntP, 41).Value
-                    End Select
-
-                    .BUNKI_OPE = spdWork_Sheet1.Cells(cntP, 42).Value
-                    .BUNKI_DISPOSE1 = spdWork_Sheet1.Cells(cntP, 43).Value
-                    .BUNKI_DISPOSE2 = spdWork_Sheet1.Cells(cntP, 44).Value
-                    .BUNKI_FUKUSYOBYO = spdWork_Sheet1.Cells(cntP, 45).Value
-                    ' Column 46 selects whether the severity 1 value feeds the age branch or the
-                    ' JCS branch. Any other value leaves both unset.
-                    Select Case spdWork_Sheet1.Cells(cntP, 46).Value
-                        Case "1"
-                            .BUNKI_JYUSYONENREI = spdWork_Sheet1.Cells(cntP, 47).Value
-                        Case "2"
-                            .BUNKI_JYUSYOJCS = spdWork_Sheet1.Cells(cntP, 47).Value
-                    End Select
-
-                    ' Column 48 selects which severity 2 branch field receives column 49. Unlisted
-                    ' values set none of them.
-                    Select Case spdWork_Sheet1.Cells(cntP, 48).Value
-                        Case "7"
-                            .BUNKI_ICHIRYOSOKU = spdWork_Sheet1.Cells(cntP, 49).Value
-                        Case "6"
-                            .BUNKI_OPEKAISU = spdWork_Sheet1.Cells(cntP, 49).Value
-                        Case "4"
-                            .BUNKI_KATARYOGAN = spdWork_Sheet1.Cells(cntP, 49).Value
-                        Case "5"
-                            .BUNKI_KATARYOGAWA = spdWork_Sheet1.Cells(cntP, 49).Value
-                        Case "8"
-                            .BUNKI_RIHA = spdWork_Sheet1.Cells(cntP, 49).Value
-                        Case "13"
-                            .BUNKI_TENIN = spdWork_Sheet1.Cells(cntP, 49).Value
-                    End Select
-                    .BUNKI_SUIEN = spdWork_Sheet1.Cells(cntP, 51).Value
-
-                    If txtMDBVersion.Text >= "2016" Then
-                        Select Case spdWork_Sheet1.Cells(cntP, 52).Value
-                            Case "11"
-                                .BUNKI_RANKINSCALE = spdWork_Sheet1.Cells(cntP, 53).Value
-                            Case "12"
-                                .BUNKI_ADROP = spdWork_Sheet1.Cells(cntP, 53).Value
-                            Case "14"
-                                .BUNKI_NOSOCCYUHASSYO = spdWork_Sheet1.Cells(cntP, 53).Value
-                            Case "15"
-                                .BUNKI_CHILDPUGH = spdWork_Sheet1.Cells(cntP, 53).Value
-                        End Select
-                    End If
 
 
-                    dtHanteiData = da.GetDpcHanteiData(Me.txtMDBVersion.Text, dspdWork, cnHantei)
-                    ' With no match, the error text goes to column 4. With exactly one match, it
-                    ' is applied directly.
-                    Select Case dtHanteiData.Rows.Count
-                        Case 0
-                            '該当なし。Spreadのセルに「**診断群分類が取得できませんでした**」をセット
-                            spdWork_Sheet1.Cells(cntP, 4).Value = "**診断群分類が取得できませんでした**"
-                            ' Column 1 gets the ICD10 code so the unresolved row still has a
-                            ' grouping key for the sort below.
-                            spdWork_Sheet1.Cells(cntP, 1).Value = spdWork_Sheet1.Cells(cntP, 22).Value
-                        Case 1
-                            '診断群分類設定
-                            Dim drDpcHantei As DataRow = dtHanteiData.Rows(0)
-                            setspdHanteiWorkRow(cntP, drDpcHantei)
-
-                        Case Else
-                            '該当ケースが複数
-                            For Each drHanteiHukusu As DataRow In dtHanteiData.Rows
-                                ' When several classifications match, the one whose DPC code has
-                                ' an 8th character equal to the age-branch value in column 41 is
-                                ' applied. Only the first such match is used.
-                                Dim dpcCdBunki As String = Mid(drHanteiHukusu("MST12_CHANGE.DPCCD"), 8, 1)
-                                If dpcCdBunki = spdWork_Sheet1.Cells(cntP, 41).Value Then
-                                    '診断群分類設定
-                                    setspdHanteiWorkRow(cntP, drHanteiHukusu)
-                                    Exit For
-                                End If
-                            Next
-                            ' This relies on setspdHanteiWorkRow filling column 3. An unset cell
-                            ' is Nothing, and Nothing equals String.Empty in VB, so the row counts
-                            ' as unresolved when no candidate matched.
-                            If spdWork_Sheet1.Cells(cntP, 3).Value = String.Empty Then
-                                '該当なし。Spreadのセルに「**診断群分類が複数存在します。重症度等の条件を確認してください**」をセット
-                                spdWork_Sheet1.Cells(cntP, 4).Value = "**診断群分類が複数存在します。重症度等の条件を確認してください**"
+                        dtHanteiData = da.GetDpcHanteiData(Me.txtMDBVersion.Text, dspdWork, cnHantei)
+                        ' With no match, the error text goes to column 4. With exactly one match, it
+                        ' is applied directly.
+                        Select Case dtHanteiData.Rows.Count
+                            Case 0
+                                '該当なし。Spreadのセルに「**診断群分類が取得できませんでした**」をセット
+                                spdWork_Sheet1.Cells(cntP, 4).Value = "**診断群分類が取得できませんでした**"
+                                ' Column 1 gets the ICD10 code so the unresolved row still has a
+                                ' grouping key for the sort below.
                                 spdWork_Sheet1.Cells(cntP, 1).Value = spdWork_Sheet1.Cells(cntP, 22).Value
-                            End If
-                    End Select
+                            Case 1
+                                '診断群分類設定
+                                Dim drDpcHantei As DataRow = dtHanteiData.Rows(0)
+                                setspdHanteiWorkRow(cntP, drDpcHantei)
+
+                            Case Else
+                                '該当ケースが複数
+                                For Each drHanteiHukusu As DataRow In dtHanteiData.Rows
+                                    ' When several classifications match, the one whose DPC code has
+                                    ' an 8th character equal to the age-branch value in column 41 is
+                                    ' applied. Only the first such match is used.
+                                    Dim dpcCdBunki As String = Mid(drHanteiHukusu("MST12_CHANGE.DPCCD"), 8, 1)
+                                    If dpcCdBunki = spdWork_Sheet1.Cells(cntP, 41).Value Then
+                                        '診断群分類設定
+                                        setspdHanteiWorkRow(cntP, drHanteiHukusu)
+                                        Exit For
+                                    End If
+                                Next
+                                ' This relies on setspdHanteiWorkRow filling column 3. An unset cell
+                                ' is Nothing, and Nothing equals String.Empty in VB, so the row counts
+                                ' as unresolved when no candidate matched.
+                                If spdWork_Sheet1.Cells(cntP, 3).Value = String.Empty Then
+                                    '該当なし。Spreadのセルに「**診断群分類が複数存在します。重症度等の条件を確認してください**」をセット
+                                    spdWork_Sheet1.Cells(cntP, 4).Value = "**診断群分類が複数存在します。重症度等の条件を確認してください**"
+                                    spdWork_Sheet1.Cells(cntP, 1).Value = spdWork_Sheet1.Cells(cntP, 22).Value
+                                End If
+                        End Select
 
 
-                End With
+                    End With
 
-                BarRun.PerformStep()
-                ' The loop runs on the UI thread, so the panel is repainted explicitly to show
-                ' progress.
-                pnlRun.Invalidate(True)
-                pnlRun.Update()
+                    BarRun.PerformStep()
+                    ' The loop runs on the UI thread, so the panel is repainted explicitly to show
+                    ' progress.
+                    pnlRun.Invalidate(True)
+                    pnlRun.Update()
 
-            Next
+                Next
 
-            cnHantei.Close()
-            cnHantei.Dispose()
+            Finally
+                cnHantei.Close()
+                cnHantei.Dispose()
+            End Try
 
             Dim sortInfo(0) As FarPoint.Win.Spread.SortInfo
             ' This sorts on column 2 in descending order, because the second argument is the
@@ -446,27 +450,29 @@ Partial Public Class frmMain
             ' Runs of consecutive rows with the same column 1 value form groups. Each group is
             ' sorted on its own, and its first row after sorting is flagged "1" in column 60.
             ' Example: column 1 values A, A, B sort rows 0–1 together and flag rows 0 and 2.
-            Dim tmpDpcCd As String = spdWork_Sheet1.Cells(0, 1).Value
-            Dim tmpStartRow As Integer = 0
-            Dim intcntRowSort As Integer = 1
-            ' intcntRowSort is the length of the current run and starts at 1 for the run's first
-            ' row. SortRows takes a start row and a count.
-            For cntRowSort As Integer = 1 To spdWork_Sheet1.RowCount - 1
-                If tmpDpcCd <> spdWork_Sheet1.Cells(cntRowSort, 1).Value Then
-                    spdWork_Sheet1.SortRows(tmpStartRow, intcntRowSort, sortInfo)
-                    spdWork_Sheet1.Cells(tmpStartRow, 60).Value = "1"
-                    tmpDpcCd = spdWork_Sheet1.Cells(cntRowSort, 1).Value
-                    tmpStartRow = cntRowSort
-                    intcntRowSort = 1
-                Else
-                    intcntRowSort = intcntRowSort + 1
-                End If
+            If spdWork_Sheet1.RowCount > 0 Then
+                Dim tmpDpcCd As String = spdWork_Sheet1.Cells(0, 1).Value
+                Dim tmpStartRow As Integer = 0
+                Dim intcntRowSort As Integer = 1
+                ' intcntRowSort is the length of the current run and starts at 1 for the run's first
+                ' row. SortRows takes a start row and a count.
+                For cntRowSort As Integer = 1 To spdWork_Sheet1.RowCount - 1
+                    If tmpDpcCd <> spdWork_Sheet1.Cells(cntRowSort, 1).Value Then
+                        spdWork_Sheet1.SortRows(tmpStartRow, intcntRowSort, sortInfo)
+                        spdWork_Sheet1.Cells(tmpStartRow, 60).Value = "1"
+                        tmpDpcCd = spdWork_Sheet1.Cells(cntRowSort, 1).Value
+                        tmpStartRow = cntRowSort
+                        intcntRowSort = 1
+                    Else
+                        intcntRowSort = intcntRowSort + 1
+                    End If
 
-            Next
-            ' The last run has no following row with a different key, so it is closed here, after
-            ' the loop.
-            spdWork_Sheet1.SortRows(tmpStartRow, intcntRowSort, sortInfo)
-            spdWork_Sheet1.Cells(tmpStartRow, 60).Value = "1"
+                Next
+                ' The last run has no following row with a different key, so it is closed here, after
+                ' the loop.
+                spdWork_Sheet1.SortRows(tmpStartRow, intcntRowSort, sortInfo)
+                spdWork_Sheet1.Cells(tmpStartRow, 60).Value = "1"
+            End If
             Return True
         Catch ex As Exception
             ' Throw without an argument keeps the original stack trace.
