@@ -475,7 +475,7 @@ Partial Public Class frmJyukeizu
                             ' procedure name instead of あり, so two rows of one code are told apart
                             ' by name. This reads the previous row's column 37, which is written
                             ' at the end of each row.
-                            If kensu1 > 0 And spdJyukeizu_Sheet1.Cells(kensu1 - 1, 37).Value = spdJyukeizuWork2_Sheet1.Cells(i, 1).Value Then
+                            If kensu1 > 0 AndAlso spdJyukeizu_Sheet1.Cells(kensu1 - 1, 37).Value = spdJyukeizuWork2_Sheet1.Cells(i, 1).Value Then
                                 spdJyukeizu_Sheet1.Cells(kensu1 - 1, 15).Value = spdJyukeizuWork2_Sheet1.Cells(i, 25).Value
                                 spdJyukeizu_Sheet1.Cells(kensu1, 15).Value = spdJyukeizuWork2_Sheet1.Cells(i, 25).Value
                             Else
@@ -501,7 +501,7 @@ Partial Public Class frmJyukeizu
                         If spdJyukeizuWork2_Sheet1.Cells(i, 14).Value = "0" Then
                             spdJyukeizu_Sheet1.Cells(kensu1, 21).Value = "なし"
                         Else
-                            If kensu1 > 0 And spdJyukeizu_Sheet1.Cells(kensu1 - 1, 37).Value = spdJyukeizuWork2_Sheet1.Cells(i, 1).Value Then
+                            If kensu1 > 0 AndAlso spdJyukeizu_Sheet1.Cells(kensu1 - 1, 37).Value = spdJyukeizuWork2_Sheet1.Cells(i, 1).Value Then
                                 spdJyukeizu_Sheet1.Cells(kensu1 - 1, 21).Value = spdJyukeizuWork2_Sheet1.Cells(i, 26).Value
                                 spdJyukeizu_Sheet1.Cells(kensu1, 21).Value = spdJyukeizuWork2_Sheet1.Cells(i, 26).Value
                             Else
@@ -1471,7 +1471,7 @@ Partial Public Class frmJyukeizu
 
                 ' A single-row tree with none of the tested level flags gets └ at column 36.
                 If flgSJyukei = False AndAlso flgBJyukei = False AndAlso flgShujyutuJyukei1 = False AndAlso
-                        flgShoChiJyukei1 = False AndAlso flgFukuSyoByo = False Then
+                        flgShoChiJyukei1 = False AndAlso flgShoChiJyukei2 = False AndAlso flgFukuSyoByo = False Then
                     spdJyukeizu_Sheet1.Cells(spdJyukeizu_Sheet1.RowCount - 1, 36).Value = kugiriShita
                 End If
             End If
