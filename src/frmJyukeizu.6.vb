@@ -465,7 +465,7 @@ Private Function createJyukeizu_2022() As Boolean
                         ' The value "0" is shown as なし.
                         If spdJyukeizuWork2_Sheet1.Cells(iLoop, 13).Value = "0" Then
                             spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 15).Value = "なし"
-                        ElseIf jyukeizuCnt > 0 And spdJyukeizu_Sheet1.Cells(jyukeizuCnt - 1, 37).Value = spdJyukeizuWork2_Sheet1.Cells(iLoop, 1).Value Then
+                        ElseIf jyukeizuCnt > 0 AndAlso spdJyukeizu_Sheet1.Cells(jyukeizuCnt - 1, 37).Value = spdJyukeizuWork2_Sheet1.Cells(iLoop, 1).Value Then
                             spdJyukeizu_Sheet1.Cells(jyukeizuCnt - 1, 15).Value = spdJyukeizuWork2_Sheet1.Cells(iLoop, 25).Value
                             spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 15).Value = spdJyukeizuWork2_Sheet1.Cells(iLoop, 25).Value
                         Else
@@ -486,7 +486,7 @@ Private Function createJyukeizu_2022() As Boolean
                         spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 19).Value = "手術・処置２"
                         If spdJyukeizuWork2_Sheet1.Cells(iLoop, 14).Value = "0" Then
                             spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 21).Value = "なし"
-                        ElseIf jyukeizuCnt > 0 And spdJyukeizu_Sheet1.Cells(jyukeizuCnt - 1, 37).Value = spdJyukeizuWork2_Sheet1.Cells(iLoop, 1).Value Then
+                        ElseIf jyukeizuCnt > 0 AndAlso spdJyukeizu_Sheet1.Cells(jyukeizuCnt - 1, 37).Value = spdJyukeizuWork2_Sheet1.Cells(iLoop, 1).Value Then
                             spdJyukeizu_Sheet1.Cells(jyukeizuCnt - 1, 21).Value = spdJyukeizuWork2_Sheet1.Cells(iLoop, 26).Value
                             spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 21).Value = spdJyukeizuWork2_Sheet1.Cells(iLoop, 26).Value
                         Else
@@ -1385,9 +1385,9 @@ Private Function createJyukeizu_2022() As Boolean
             Next
 
             If spdJyukeizu_Sheet1.RowCount = 1 AndAlso _
-                Not nenreiFlg AndAlso Not opeFlg AndAlso Not dispose1Flg AndAlso Not dispose2Flg AndAlso Not jyusyoFlg Then
-                ' A code with one tree row and no age, surgery, procedure or severity branch gets
-                ' "└" so its code still hangs from a line.
+                Not nenreiFlg AndAlso Not opeFlg AndAlso Not dispose1Flg AndAlso Not dispose2Flg AndAlso Not fukusyobyoFlg AndAlso Not jyusyoFlg Then
+                ' A code with one tree row and no age, surgery, procedure, comorbidity or severity
+                ' branch gets "└" so its code still hangs from a line.
                 spdJyukeizu_Sheet1.Cells(spdJyukeizu_Sheet1.RowCount - 1, 36).Value = bar4
             End If
             ' Each unused level hides its six columns. The surgery, procedure and comorbidity
