@@ -337,7 +337,7 @@ Partial Class frmOpeSearch
         Me.FpSpread5.Name = "FpSpread5"
         Me.FpSpread5.RetainSelectionBlock = False
         Me.FpSpread5.RowSplitBoxPolicy = FarPoint.Win.Spread.SplitBoxPolicy.Never
-        Me.FpSpread5.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {Me.spdOpe_Sheet1})
+        Me.FpSpread5.Sheets.AddRange(New FarPoint.Win.Spread.SheetView() {New FarPoint.Win.Spread.SheetView()})
         Me.FpSpread5.Size = New System.Drawing.Size(687, 320)
         Me.FpSpread5.Skin = FarPoint.Win.Spread.DefaultSpreadSkins.Classic
         Me.FpSpread5.TabIndex = 3
