@@ -142,42 +142,45 @@ Partial Public Class frmMain
         Dim erec As New MST11_DPCModel
         Dim cn As New OleDbConnection(wk_ConnectionString)
         cn.Open()
+        Try
 
-        '---------------------------------------
-        'データ読込
-        '---------------------------------------
-        Dim da As New MST11_DPCDA
-        Dim dt As DataTable
-        dt = da.GetData(DPCCD, cn)
-        ' When no row matches, the caller gets a model with every field left at its default. If
-        ' several rows match, only the first is used.
-        If dt.Rows.Count > 0 Then
-            With dt.Rows(0)
-                '構造体へMOVE
-                erec.DPCSEQNO = .Item("DPCSEQNO") & ""                             'DPCSEQNO
-                erec.DPCCD = .Item("DPCCD") & ""                                    'DPCコード
-                erec.DPCSYOBYONAME = .Item("DPCSYOBYONAME") & ""             'DPC傷病名
-                erec.DPCOPENAME = .Item("DPCOPENAME") & ""                          'DPC手術名
-                erec.DPCDISPOSE1NAME = .Item("DPCDISPOSE1NAME") & ""               'DPC処置Ⅰ名
-                erec.DPCDISPOSE2NAME = .Item("DPCDISPOSE2NAME") & ""               'DPC処置Ⅱ名
-                erec.DPCFUKUSYOBYONAME = .Item("DPCFUKUSYOBYONAME") & "" 'DPC副傷病名
-                erec.DPCJYUSYONAME = .Item("DPCJYUSYONAME") & ""             'DPC重症度名
-                erec.DPCNYUIN1 = .Item("DPCNYUIN1") & ""                           '1日目
-                erec.DPCNYUIN2 = .Item("DPCNYUIN2") & ""                           '2～入院期間Ⅱまで
-                erec.DPCNYUIN3 = .Item("DPCNYUIN3") & ""                           '入院期間Ⅱ～
-                erec.DPCTENSU1 = .Item("DPCTENSU1") & ""                           '1日目点数
-                erec.DPCTENSU2 = .Item("DPCTENSU2") & ""                           '2～入院期間Ⅱまで点数
-                erec.DPCTENSU3 = .Item("DPCTENSU3") & ""                           '入院期間Ⅱ～点数
-                erec.CHANGEKBN = .Item("CHANGEKBN") & ""                          '変更区分
-                erec.YUKODTS = .Item("YUKODTS") & ""                               '有効開始日
-                erec.YUKODTE = .Item("YUKODTE") & ""                               '有効終了日
-                erec.UPDDT = .Item("UPDDT") & ""                                       '更新日付
-                erec.HOKATSUFLG = .Item("HOKATSUFLG") & ""                        '包括対象フラグ
-            End With
-        End If
-        '---------------------------------------
-        cn.Close()
-        cn.Dispose()
+            '---------------------------------------
+            'データ読込
+            '---------------------------------------
+            Dim da As New MST11_DPCDA
+            Dim dt As DataTable
+            dt = da.GetData(DPCCD, cn)
+            ' When no row matches, the caller gets a model with every field left at its default. If
+            ' several rows match, only the first is used.
+            If dt.Rows.Count > 0 Then
+                With dt.Rows(0)
+                    '構造体へMOVE
+                    erec.DPCSEQNO = .Item("DPCSEQNO") & ""                             'DPCSEQNO
+                    erec.DPCCD = .Item("DPCCD") & ""                                    'DPCコード
+                    erec.DPCSYOBYONAME = .Item("DPCSYOBYONAME") & ""             'DPC傷病名
+                    erec.DPCOPENAME = .Item("DPCOPENAME") & ""                          'DPC手術名
+                    erec.DPCDISPOSE1NAME = .Item("DPCDISPOSE1NAME") & ""               'DPC処置Ⅰ名
+                    erec.DPCDISPOSE2NAME = .Item("DPCDISPOSE2NAME") & ""               'DPC処置Ⅱ名
+                    erec.DPCFUKUSYOBYONAME = .Item("DPCFUKUSYOBYONAME") & "" 'DPC副傷病名
+                    erec.DPCJYUSYONAME = .Item("DPCJYUSYONAME") & ""             'DPC重症度名
+                    erec.DPCNYUIN1 = .Item("DPCNYUIN1") & ""                           '1日目
+                    erec.DPCNYUIN2 = .Item("DPCNYUIN2") & ""                           '2～入院期間Ⅱまで
+                    erec.DPCNYUIN3 = .Item("DPCNYUIN3") & ""                           '入院期間Ⅱ～
+                    erec.DPCTENSU1 = .Item("DPCTENSU1") & ""                           '1日目点数
+                    erec.DPCTENSU2 = .Item("DPCTENSU2") & ""                           '2～入院期間Ⅱまで点数
+                    erec.DPCTENSU3 = .Item("DPCTENSU3") & ""                           '入院期間Ⅱ～点数
+                    erec.CHANGEKBN = .Item("CHANGEKBN") & ""                          '変更区分
+                    erec.YUKODTS = .Item("YUKODTS") & ""                               '有効開始日
+                    erec.YUKODTE = .Item("YUKODTE") & ""                               '有効終了日
+                    erec.UPDDT = .Item("UPDDT") & ""                                       '更新日付
+                    erec.HOKATSUFLG = .Item("HOKATSUFLG") & ""                        '包括対象フラグ
+                End With
+            End If
+            '---------------------------------------
+        Finally
+            cn.Close()
+            cn.Dispose()
+        End Try
 
         Return erec
     End Function
