@@ -33,8 +33,8 @@ Partial Public Class frmMain
 
         ' Looks up the procedure-1 master rows for this disease group and code, and returns the
         ' matches. An empty code or no matching row gives one entry with RtnValue "0". The list
-        ' comes back empty only in one case: there are several rows, every row has DISPOSECD2 set,
-        ' and none of those codes was entered.
+        ' comes back empty only when every row has DISPOSECD2 set and none of those codes was
+        ' entered.
         Try
 
             Dim mstKey As New MST07_DISPOSE1Model
@@ -60,12 +60,14 @@ Partial Public Class frmMain
                 Case 0
                     mRet.RtnValue = "0"
                     retList.Add(mRet)
-                ' A single master row is taken as it is. Its DISPOSECD2 is not checked against the
-                ' entered procedures; that filtering happens only when there are several rows.
+                ' A single master row is taken when its DISPOSECD2 is blank or was entered, as
+                ' with several rows.
                 Case 1
-                    mRet = New MST07_DISPOSE1Model
-                    Call set_getDpcHantei_Dispose1_row(mRet, dt.Rows(0))
-                    retList.Add(mRet)
+                    If dt.Rows(0).Item("DISPOSECD2") & "" = String.Empty OrElse listDispose1.Exists(Function(drow) drow.DISPOSECD = dt.Rows(0).Item("DISPOSECD2") & "") Then
+                        mRet = New MST07_DISPOSE1Model
+                        Call set_getDpcHantei_Dispose1_row(mRet, dt.Rows(0))
+                        retList.Add(mRet)
+                    End If
 
                 Case Else
 
@@ -200,9 +202,11 @@ Partial Public Class frmMain
                     mRet.RtnValue = "0"
                     retList.Add(mRet)
                 Case 1
-                    mRet = New MST08_DISPOSE2Model
-                    Call set_getDpcHantei_Dispose2_row(mRet, dt.Rows(0))
-                    retList.Add(mRet)
+                    If dt.Rows(0).Item("DISPOSECD2") & "" = String.Empty OrElse listDispose2.Exists(Function(drow) drow.DISPOSECD = dt.Rows(0).Item("DISPOSECD2") & "") Then
+                        mRet = New MST08_DISPOSE2Model
+                        Call set_getDpcHantei_Dispose2_row(mRet, dt.Rows(0))
+                        retList.Add(mRet)
+                    End If
 
                 Case Else
 
