@@ -1260,58 +1260,58 @@ Partial Public Class frmJyukeizu
             Next
 
             '記号列の分岐線
-            Dim MyROW As Integer = 2
-            ' MyROW is a column index despite its name. It walks the even connector columns 2 to
-            ' 34; column 0 has no column to its left. A row's ─ that continues into a │, └ or ├ in
-            ' the row below is turned into a branch symbol. It becomes ┬ when the row has text to
-            ' its left, and ├ when it does not, so the vertical line passes through. This pass
-            ' needs the horizontal fill above to have run first. It must also run before the width
-            ' pass, which turns lone ─ cells into longer strings that no longer equal Kigo_Yoko.
-            Do Until MyROW > 34
+            Dim MyCOL As Integer = 2
+            ' MyCOL walks the even connector columns 2 to 34; column 0 has no column to its left. A
+            ' row's ─ that continues into a │, └ or ├ in the row below is turned into a branch
+            ' symbol. It becomes ┬ when the row has text to its left, and ├ when it does not, so the
+            ' vertical line passes through. This pass needs the horizontal fill above to have run
+            ' first. It must also run before the width pass, which turns lone ─ cells into longer
+            ' strings that no longer equal Kigo_Yoko.
+            Do Until MyCOL > 34
                 For Me_Gyo As Integer = 0 To Me.spdJyukeizu_Sheet1.RowCount - 1
-                    If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW - 1).Value <> String.Empty Then
+                    If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL - 1).Value <> String.Empty Then
                         Dim tagetChk As Integer = 0
-                        If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value = Kigo_Yoko _
+                        If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value = Kigo_Yoko _
                         AndAlso Me_Gyo < Me.spdJyukeizu_Sheet1.RowCount - 1 Then
                             tagetChk = 1
                         End If
                         If tagetChk <> 0 AndAlso _
-                         (Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyROW).Value = Kigo_Hyoji Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyROW).Value = Kigo_Hyoji3 Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyROW).Value = Kigo_Hyoji2) Then
-                            Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value = Kigo_Tate
+                         (Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyCOL).Value = Kigo_Hyoji Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyCOL).Value = Kigo_Hyoji3 Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyCOL).Value = Kigo_Hyoji2) Then
+                            Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value = Kigo_Tate
                         End If
                     Else
                         Dim tagetChk As Integer = 0
-                        If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value = Kigo_Yoko _
+                        If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value = Kigo_Yoko _
                         AndAlso Me_Gyo < Me.spdJyukeizu_Sheet1.RowCount - 1 Then
                             tagetChk = 1
                         End If
                         If tagetChk <> 0 AndAlso _
-                         (Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyROW).Value = Kigo_Hyoji Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyROW).Value = Kigo_Yoko Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyROW).Value = Kigo_Hyoji3) Then
-                            Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value = Kigo_Hyoji2
+                         (Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyCOL).Value = Kigo_Hyoji Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyCOL).Value = Kigo_Yoko Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo + 1, MyCOL).Value = Kigo_Hyoji3) Then
+                            Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value = Kigo_Hyoji2
                             ' If the row above is still a plain ─, it becomes ┬ so the branch
                             ' opens there.
-                            If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo - 1, MyROW).Value = Kigo_Yoko AndAlso _
-                             (Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value = Kigo_Hyoji Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value = Kigo_Hyoji2 Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value = Kigo_Hyoji3) Then
-                                Me.spdJyukeizu_Sheet1.Cells(Me_Gyo - 1, MyROW).Value = Kigo_Tate
+                            If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo - 1, MyCOL).Value = Kigo_Yoko AndAlso _
+                             (Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value = Kigo_Hyoji Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value = Kigo_Hyoji2 Or Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value = Kigo_Hyoji3) Then
+                                Me.spdJyukeizu_Sheet1.Cells(Me_Gyo - 1, MyCOL).Value = Kigo_Tate
                             End If
                         End If
                     End If
                 Next
-                MyROW = MyROW + 2
+                MyCOL = MyCOL + 2
             Loop
             '横線の桁揃え
-            MyROW = 1
+            MyCOL = 1
             ' The odd columns 1 to 35 hold titles, branch values and names. Each lone ─ in such a
             ' column is widened to the length of the column's longest text, so lines stay joined
             ' after auto-sizing. For example, if the longest name in column 11 has 6 characters,
             ' every ─ there becomes ──────. A column whose longest text is one character is left
             ' as it is.
-            Do Until MyROW > 35
+            Do Until MyCOL > 35
                 Dim MyLen As Integer = 0
                 For Me_Gyo As Integer = 0 To Me.spdJyukeizu_Sheet1.RowCount - 1
-                    If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value <> String.Empty Then
-                        If MyLen < Len(Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value) Then
-                            MyLen = Len(Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value)
+                    If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value <> String.Empty Then
+                        If MyLen < Len(Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value) Then
+                            MyLen = Len(Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value)
                         End If
                     End If
                 Next
@@ -1322,12 +1322,12 @@ Partial Public Class frmJyukeizu
                     ' Kigo_Yoko is turned into its first Char for New String.
                     MyStr = New String(Kigo_Yoko, MyLen)
                     For Me_Gyo As Integer = 0 To Me.spdJyukeizu_Sheet1.RowCount - 1
-                        If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value = Kigo_Yoko Then
-                            Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyROW).Value = MyStr
+                        If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value = Kigo_Yoko Then
+                            Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, MyCOL).Value = MyStr
                         End If
                     Next
                 End If
-                MyROW = MyROW + 2
+                MyCOL = MyCOL + 2
             Loop
 
             '1行の時、分岐項目がすべて無ければ終了判定をマーク
