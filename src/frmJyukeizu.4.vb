@@ -375,7 +375,7 @@ Partial Public Class frmJyukeizu
 
 
             '重複データの比較
-            Dim hiritsu_Int As Integer = 0
+            Dim jyukeizuCnt As Integer = 0
             Dim add_Str As String = "┬"               '子データあり
             Dim add_Str2 As String = "─"               '子データなし
             Dim add_Str3 As String = "│"               '下に継続
@@ -386,224 +386,224 @@ Partial Public Class frmJyukeizu
 
                 If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 29).Value <> "1" Then
                     '何もセットされていない場合は基準データをセット
-                    Me.spdJyukeizu_Sheet1.RowCount = hiritsu_Int + 1
+                    Me.spdJyukeizu_Sheet1.RowCount = jyukeizuCnt + 1
                     ' Clears the values of columns 0–44 of the new row, so no earlier text remains
                     ' before the branch cells are filled.
-                    Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 0, hiritsu_Int, 44).Value = String.Empty
+                    Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 0, jyukeizuCnt, 44).Value = String.Empty
 
                     '症区判定--本来は入院目的だが、今回は表示しない
                     If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 6).Value <> DATA_CONST1 Then
                         '年齢等
                         If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 5).Value <> DATA_CONST1 Then
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 1).Value = "病態等分類/年齢"
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 1).Value = "病態等分類/年齢"
                         Else
                             '年齢
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 1).Value = "年齢"
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 1).Value = "年齢"
                         End If
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 6).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 6).Value
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 7).Value <> DATA_CONST1 Then
                         '月齢
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 1).Value = "年齢"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 7).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 1).Value = "年齢"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 7).Value
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 8).Value <> DATA_CONST1 Then
                         '出生時体重
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 1).Value = "出生時体重"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 8).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 1).Value = "出生時体重"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 8).Value
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 9).Value <> DATA_CONST1 Then
                         'JCS
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 1).Value = "JCS"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 9).Value            'JCS 
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 1).Value = "JCS"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 9).Value            'JCS 
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 10).Value <> DATA_CONST1 Then
                         'BURNiX
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 1).Value = "BurnIndex"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 10).Value           'BURNiX
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 1).Value = "BurnIndex"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 10).Value           'BURNiX
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 11).Value <> DATA_CONST1 Then
                         'GAF
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 1).Value = "GAF"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 11).Value      'GAF
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 1).Value = "GAF"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 5).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 23).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 39).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 11).Value      'GAF
                     End If
 
                     '枠をセット
-                    If Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 1).Value <> String.Empty Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 0).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 2).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 4).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 3).Value = add_Str2
+                    If Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 1).Value <> String.Empty Then
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 0).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 2).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 4).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 3).Value = add_Str2
                     End If
 
                     '手術
                     If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 12).Value <> DATA_CONST2 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 7).Value = "手術"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 7).Value = "手術"
 
                         ' A surgery value of "99" is shown as "なし" and any other value as "あり".
                         ' The raw value goes to column 40 for the later parent lookup.
                         If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 12).Value = "99" Then
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 9).Value = "なし"
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 9).Value = "なし"
                         Else
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 9).Value = "あり"
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 9).Value = "あり"
                         End If
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 11).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 24).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 11).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 24).Value
 
                         '枠
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 6).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 8).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 10).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 6).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 8).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 10).Value = add_Str2
 
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 40).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 12).Value 'ソート順保持用
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 40).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 12).Value 'ソート順保持用
                     End If
 
                     '処置１
                     If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 13).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 13).Value = "手術・処置１"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 13).Value = "手術・処置１"
 
                         ' "0" shows as "なし" (none). When the previous display row has the same DPC
                         ' code (column 37, already written in the previous pass), both rows show
                         ' the treatment name instead of "あり" (present), so the two rows stay
-                        ' distinguishable. The check needs hiritsu_Int > 0 because row 0 has no
+                        ' distinguishable. The check needs jyukeizuCnt > 0 because row 0 has no
                         ' previous row.
                         If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 13).Value = "0" Then
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 15).Value = "なし"
-                        ElseIf hiritsu_Int > 0 AndAlso Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int - 1, 37).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 1).Value Then
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int - 1, 15).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 25).Value
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 15).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 25).Value
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 15).Value = "なし"
+                        ElseIf jyukeizuCnt > 0 AndAlso Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt - 1, 37).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 1).Value Then
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt - 1, 15).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 25).Value
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 15).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 25).Value
                         Else
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 15).Value = "あり"
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 15).Value = "あり"
                         End If
 
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 17).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 25).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 17).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 25).Value
 
                         '枠
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 41).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 13).Value 'ソート順保持用
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 12).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 14).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 16).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 41).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 13).Value 'ソート順保持用
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 12).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 14).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 16).Value = add_Str2
                     End If
 
                     '処置２
                     If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 14).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 19).Value = "手術・処置２"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 19).Value = "手術・処置２"
 
                         If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 14).Value = "0" Then
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 21).Value = "なし"
-                        ElseIf hiritsu_Int > 0 AndAlso Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int - 1, 37).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 1).Value Then
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int - 1, 21).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 26).Value
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 21).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 26).Value
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 21).Value = "なし"
+                        ElseIf jyukeizuCnt > 0 AndAlso Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt - 1, 37).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 1).Value Then
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt - 1, 21).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 26).Value
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 21).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 26).Value
                         Else
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 21).Value = "あり"
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 21).Value = "あり"
                         End If
 
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 23).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 26).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 42).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 14).Value 'ソート順保持用
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 23).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 26).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 42).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 14).Value 'ソート順保持用
 
                         '枠
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 18).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 20).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 22).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 18).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 20).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 22).Value = add_Str2
                     End If
 
                     '副傷病
                     If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 15).Value <> DATA_CONST1 Then
                         '2013年度から名称変更
                         If NENDO = "2012" Then
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 25).Value = "副傷病"
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 25).Value = "副傷病"
                         Else
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 25).Value = "定義副傷病"
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 25).Value = "定義副傷病"
                         End If
 
                         If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 15).Value = "0" Then
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 27).Value = "なし"
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 27).Value = "なし"
                         Else
-                            Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 27).Value = "あり"
+                            Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 27).Value = "あり"
                         End If
 
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 29).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 27).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 43).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 15).Value 'ソート順保持用
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 29).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 27).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 43).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 15).Value 'ソート順保持用
 
                         '枠
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 24).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 26).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 28).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 24).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 26).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 28).Value = add_Str2
                     End If
 
                     '重症度等
                     If Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 16).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value = "重症度等"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 16).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value = "重症度等"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 16).Value
 
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 17).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value = "重症度等"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 17).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value = "重症度等"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 17).Value
 
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 18).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value = "重症度等"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 18).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value = "重症度等"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 18).Value
 
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 19).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value = "重症度等"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 19).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value = "重症度等"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 19).Value
 
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 20).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value = "重症度等"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 20).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value = "重症度等"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 20).Value
 
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 21).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value = "重症度等"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 21).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value = "重症度等"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 21).Value
 
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 22).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value = "重症度等"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 22).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value = "重症度等"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 22).Value
 
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 31).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value = "重症度等"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 31).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value = "重症度等"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 31).Value
 
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 32).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value = "重症度等"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 32).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value = "重症度等"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 32).Value
 
                     ElseIf Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 33).Value <> DATA_CONST1 Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value = "重症度等"
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 33).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value = "重症度等"
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 35).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 28).Value
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 44).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 33).Value
 
                     End If
 
                     '枠
-                    If Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 31).Value <> String.Empty Then
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 30).Value = add_Str2
+                    If Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 31).Value <> String.Empty Then
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 30).Value = add_Str2
 
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 32).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 34).Value = add_Str2
-                        Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 33).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 32).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 34).Value = add_Str2
+                        Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 33).Value = add_Str2
 
                     End If
 
                     '表示有無フラグをセット
                     '横計・縦計を表示する
-                    Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 36).Value = add_Str2    '縦計は全てのデータで表示
+                    Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 36).Value = add_Str2    '縦計は全てのデータで表示
                     ' Column 37 is read by the treatment row-sharing check, the vertical
                     ' connectors and the colour step, so it must hold the bare DPC code until the
                     ' colour step appends the suffix.
-                    Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 37).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 1).Value     'ソート順保持用の診断群
-                    Me.spdJyukeizu_Sheet1.Cells(hiritsu_Int, 38).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 2).Value     '出来高フラグ
+                    Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 37).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 1).Value     'ソート順保持用の診断群
+                    Me.spdJyukeizu_Sheet1.Cells(jyukeizuCnt, 38).Value = Me.spdJyukeizuWork2_Sheet1.Cells(lngi, 2).Value     '出来高フラグ
 
-                    hiritsu_Int += 1
+                    jyukeizuCnt += 1
                 End If
             Next
 
