@@ -15,12 +15,12 @@ Partial Public Class frmMain
 
             'Spread出力の変数初期化
             Dim txt5_Age As String = String.Empty '年齢
-            Dim txt5_OpeSeibetu As String = String.Empty '妊娠週数
+            Dim txt5_Ninshinsyusu As String = String.Empty '妊娠週数
             Dim txt5_Weight As String = String.Empty '体重
-            Dim txt5_NenreiGetsuRei As String = String.Empty '分娩時出血
-            Dim txt5_Dis12 As String = String.Empty '転院
+            Dim txt5_BunbenjiSyukketu As String = String.Empty '分娩時出血
+            Dim txt5_Tenin As String = String.Empty '転院
             Dim txt5_Jcs As String = String.Empty '意識レベル
-            Dim txt5_GafWeekWithDays As String = String.Empty 'GAF
+            Dim txt5_Gaf As String = String.Empty 'GAF
             Dim txt5_Burnx As String = String.Empty 'バーンズ
             Dim txt5_Suien1 As String = String.Empty
             Dim txt5_Suien2 As String = String.Empty
@@ -32,14 +32,14 @@ Partial Public Class frmMain
             Dim txt5_NosoccyuHasyo As String = String.Empty '脳卒中発症後の状態
             Dim txt5_ChildPugh As String = String.Empty 'チャイルドプグショア分類
 
-            Dim txt5_Ope2 As String = String.Empty 'ICD10
-            Dim txt5_Ope3 As String = String.Empty 'MDC
-            Dim txt5_Ope4 As String = String.Empty 'MDC分類
-            Dim txt5_Ope5 As String = String.Empty 'K Code
+            Dim txt5_Icd10 As String = String.Empty 'ICD10
+            Dim txt5_Mdc As String = String.Empty 'MDC
+            Dim txt5_MdcBunrui As String = String.Empty 'MDC分類
+            Dim txt5_Kcd As String = String.Empty 'K Code
             Dim txt5_Sokusu As String = String.Empty '測定値
-            Dim txt5_Dis11 As String = String.Empty '同日処置コード
-            Dim txt5_Dis21 As String = String.Empty '非同日処置コード
-            Dim txt5_Dis22 As String = String.Empty '副傷病
+            Dim txt5_Dispose1 As String = String.Empty '同日処置コード
+            Dim txt5_Dispose2 As String = String.Empty '非同日処置コード
+            Dim txt5_FukusyobyoIcd10 As String = String.Empty '副傷病
 
             Dim da As New MST12_CHANGEDA
             Dim dtHanteiData As New DataTable
@@ -58,20 +58,20 @@ Partial Public Class frmMain
             End If
 
 
-            txt5_OpeSeibetu = Me.txtNinshinsyusu.Text 'これを流用
+            txt5_Ninshinsyusu = Me.txtNinshinsyusu.Text
 
             txt5_Weight = Me.txtWeight.Text
-            txt5_NenreiGetsuRei = Me.txtBunbenjiSyukketu.Text  '分娩時出血
-            txt5_Dis12 = "-1"
+            txt5_BunbenjiSyukketu = Me.txtBunbenjiSyukketu.Text  '分娩時出血
+            txt5_Tenin = "-1"
             If chkTenin.Checked Then
-                txt5_Dis12 = "1"
+                txt5_Tenin = "1"
             Else
-                txt5_Dis12 = "0"
+                txt5_Tenin = "0"
             End If
 
 
             txt5_Jcs = Me.txtJcs.Text
-            txt5_GafWeekWithDays = Me.txtGaf.Text 'これを流用
+            txt5_Gaf = Me.txtGaf.Text
 
             txt5_Burnx = Me.txtBurnix.Text
             ' These are the first and second characters of the entered value. If the text is
@@ -114,19 +114,19 @@ Partial Public Class frmMain
 
                 For Each hantei In listHanteiWork
 
-                    txt5_Ope2 = hantei.GAMEN_ICD10CD
-                    txt5_Ope3 = hantei.GAMEN_MDC
-                    txt5_Ope4 = hantei.GAMEN_MDCBUNRUICD
-                    txt5_Ope5 = hantei.GAMEN_KCD
+                    txt5_Icd10 = hantei.GAMEN_ICD10CD
+                    txt5_Mdc = hantei.GAMEN_MDC
+                    txt5_MdcBunrui = hantei.GAMEN_MDCBUNRUICD
+                    txt5_Kcd = hantei.GAMEN_KCD
                     txt5_Sokusu = hantei.GAMEN_SOKUSU
-                    txt5_Dis11 = hantei.GAMEN_DISPOSE1CD
-                    txt5_Dis21 = hantei.GAMEN_DISPOSE2CD
-                    txt5_Dis22 = hantei.GAMEN_FUKUSYOBYOICD10
+                    txt5_Dispose1 = hantei.GAMEN_DISPOSE1CD
+                    txt5_Dispose2 = hantei.GAMEN_DISPOSE2CD
+                    txt5_FukusyobyoIcd10 = hantei.GAMEN_FUKUSYOBYOICD10
 
                     '項目「年齢等」マスタ参照
                     Dim mst5_NenreiTou As New MST05_NENREITOUModel
 
-                    mst5_NenreiTou = getDpcHantei_Nenrei(txt5_Ope3, txt5_Ope4, txt5_Age, txt5_OpeSeibetu, txt5_Weight, txt5_NenreiGetsuRei, txt5_Jcs, txt5_GafWeekWithDays, txt5_Burnx, txt5_Suien1, txt5_Suien2, cnHantei)
+                    mst5_NenreiTou = getDpcHantei_Nenrei(txt5_Mdc, txt5_MdcBunrui, txt5_Age, txt5_Ninshinsyusu, txt5_Weight, txt5_BunbenjiSyukketu, txt5_Jcs, txt5_Gaf, txt5_Burnx, txt5_Suien1, txt5_Suien2, cnHantei)
 
                     ' These are string comparisons. They follow year order only while version texts
                     ' are four-digit years.
@@ -135,7 +135,7 @@ Partial Public Class frmMain
                         ' replaced. Stroke state "1" gives 2 or 3, and any other state, including
                         ' empty, gives 0 or 1. The split is JCS below 10 versus 10 and above. Val
                         ' returns 0 for empty or non-numeric text, so such a JCS counts as below 10.
-                        If txt5_Ope3 = "01" AndAlso txt5_Ope4 = "0060" Then
+                        If txt5_Mdc = "01" AndAlso txt5_MdcBunrui = "0060" Then
                             Select Case Me.txtNosoccyuHasyo.Text
                                 Case "1"
                                     If Val(txt5_Jcs) < 10 Then
@@ -169,40 +169,40 @@ Partial Public Class frmMain
                     ' Each pattern produces the cross product of these three lists as grid rows. For
                     ' example, 2 × 3 × 1 gives 6 rows. If any list is empty, that pattern adds no
                     ' rows.
-                    Dim listMST6_OPE As List(Of MST06_OPEModel) = getDpcHantei_Ope(txt5_Ope3, txt5_Ope4, txt5_Ope5, listOpe, cnHantei)
-                    Dim listMST7_DISPOSE1 As List(Of MST07_DISPOSE1Model) = getDpcHantei_Dispose1(txt5_Ope3, txt5_Ope4, txt5_Dis11, listDispose1, cnHantei)
-                    Dim listMST8_DISPOSE2 As List(Of MST08_DISPOSE2Model) = getDpcHantei_Dispose2(txt5_Ope3, txt5_Ope4, txt5_Dis21, listDispose2, cnHantei)
+                    Dim listMST6_OPE As List(Of MST06_OPEModel) = getDpcHantei_Ope(txt5_Mdc, txt5_MdcBunrui, txt5_Kcd, listOpe, cnHantei)
+                    Dim listMST7_DISPOSE1 As List(Of MST07_DISPOSE1Model) = getDpcHantei_Dispose1(txt5_Mdc, txt5_MdcBunrui, txt5_Dispose1, listDispose1, cnHantei)
+                    Dim listMST8_DISPOSE2 As List(Of MST08_DISPOSE2Model) = getDpcHantei_Dispose2(txt5_Mdc, txt5_MdcBunrui, txt5_Dispose2, listDispose2, cnHantei)
 
                     '項目「副傷病」マスタ参照
                     Dim mst9_FukusyobyO As New MST09_FUKUSYOBYOModel
-                    If txt5_Dis22 <> String.Empty Then
+                    If txt5_FukusyobyoIcd10 <> String.Empty Then
                         ' A trailing Chr(36) ('$') is stripped before the lookup. The stripped value
                         ' is also what column 29 shows.
-                        If Mid(txt5_Dis22.ToString, Len(txt5_Dis22.ToString), 1) = Chr(36) Then
-                            txt5_Dis22 = Mid(txt5_Dis22.ToString, 1, Len(txt5_Dis22.ToString) - 1)
+                        If Mid(txt5_FukusyobyoIcd10.ToString, Len(txt5_FukusyobyoIcd10.ToString), 1) = Chr(36) Then
+                            txt5_FukusyobyoIcd10 = Mid(txt5_FukusyobyoIcd10.ToString, 1, Len(txt5_FukusyobyoIcd10.ToString) - 1)
                         End If
                     End If
-                    mst9_FukusyobyO = getDpcHantei_Fukusyobyo(txt5_Ope3, txt5_Ope4, txt5_Dis22, txt5_Ope5, cnHantei)
+                    mst9_FukusyobyO = getDpcHantei_Fukusyobyo(txt5_Mdc, txt5_MdcBunrui, txt5_FukusyobyoIcd10, txt5_Kcd, cnHantei)
 
                     '重症度.1 年齢・JCS
                     Dim mst10_Jyusyo1Jcs As New MST10_JYUSYO1JCSModel
-                    mst10_Jyusyo1Jcs = getDpcHantei_Jyusyo1Jcs(txt5_Ope3, txt5_Ope4, txt5_Age, txt5_Jcs, cnHantei)
+                    mst10_Jyusyo1Jcs = getDpcHantei_Jyusyo1Jcs(txt5_Mdc, txt5_MdcBunrui, txt5_Age, txt5_Jcs, cnHantei)
 
                     '重症度.2 手術・処置等
                     Dim mst10_Jyusyo2Ope As New MST10_JYUSYO2OPEModel
-                    mst10_Jyusyo2Ope = getDpcHantei_Jyusyo2Ope(txt5_Ope3, txt5_Ope4, txt5_Sokusu, txt5_Dis12, cnHantei)
+                    mst10_Jyusyo2Ope = getDpcHantei_Jyusyo2Ope(txt5_Mdc, txt5_MdcBunrui, txt5_Sokusu, txt5_Tenin, cnHantei)
 
 
                     '重症度.３
                     Dim mst10_Jyusyo3Suien As New MST10_JYUSYO3SUIENModel
-                    mst10_Jyusyo3Suien = getDpcHantei_Jyusyo3Suien(txt5_Ope3, txt5_Ope4, txt5_Suien1, txt5_Suien2, cnHantei)
+                    mst10_Jyusyo3Suien = getDpcHantei_Jyusyo3Suien(txt5_Mdc, txt5_MdcBunrui, txt5_Suien1, txt5_Suien2, cnHantei)
 
                     '画面項目（発症前ランキングスケール、ADROP、脳卒中発症後の状態、チャイルドプグショア分類）
                     Dim mst10_Jyusyo4RankinScale As New MST10_JYUSYO4RankinScaleModel
                     ' Below 2016 the default model stays in place, and columns 52 and 53 are never
                     ' written.
                     If txtMDBVersion.Text >= "2016" Then
-                        mst10_Jyusyo4RankinScale = getDpcHantei_Jyusyo4RankingScale(txt5_Ope3, txt5_Ope4, txt5_RankinScao, txt5_ADROP, txt5_NosoccyuHasyo, txt5_ChildPugh, cnHantei)
+                        mst10_Jyusyo4RankinScale = getDpcHantei_Jyusyo4RankingScale(txt5_Mdc, txt5_MdcBunrui, txt5_RankinScao, txt5_ADROP, txt5_NosoccyuHasyo, txt5_ChildPugh, cnHantei)
                     End If
 
                     For Each mst5_Ope As MST06_OPEModel In listMST6_OPE
@@ -211,14 +211,14 @@ Partial Public Class frmMain
                                 'スプレッドに出力
 
                                 spdWork_Sheet1.RowCount = spdWork_Sheet1.RowCount + 1
-                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 22).Value = txt5_Ope2 'ICD10
-                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 23).Value = txt5_Ope3 'MDC
-                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 24).Value = txt5_Ope4 'MDC分類
-                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 25).Value = txt5_Ope5 'K Code
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 22).Value = txt5_Icd10 'ICD10
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 23).Value = txt5_Mdc 'MDC
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 24).Value = txt5_MdcBunrui 'MDC分類
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 25).Value = txt5_Kcd 'K Code
                                 spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 26).Value = txt5_Sokusu '測定値
-                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 27).Value = txt5_Dis11 '同日処置1
-                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 28).Value = txt5_Dis21 '非同日処置1
-                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 29).Value = txt5_Dis22 '副傷病
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 27).Value = txt5_Dispose1 '同日処置1
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 28).Value = txt5_Dispose2 '非同日処置1
+                                spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 29).Value = txt5_FukusyobyoIcd10 '副傷病
                                 spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 30).Value = mst5_Ope.OPE1_KCD 'OPE1
                                 spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 31).Value = mst5_Ope.OPE2_KCD 'OPE2
                                 spdWork_Sheet1.Cells(spdWork_Sheet1.RowCount - 1, 32).Value = mst5_Ope.OPE3_KCD 'OPE3
@@ -235,7 +235,7 @@ Partial Public Class frmMain
                                 ' an empty string.
                                 If txtMDBVersion.Text < "2016" Then
                                     ikashugokyu = txtNyuin.Text
-                                ElseIf txt5_Ope3 = "04" AndAlso txt5_Ope4 = "0080" Then
+                                ElseIf txt5_Mdc = "04" AndAlso txt5_MdcBunrui = "0080" Then
                                     ' txt5_Age is already in years when chkMonth is checked. CType
                                     ' throws if the age text is empty or not numeric.
                                     If CType(txt5_Age, Double) < 15 Then
