@@ -60,21 +60,12 @@ Partial Public Class frmMain
                 Case 0
                     mRet.RtnValue = "0"
                     retList.Add(mRet)
-                ' A single master row is taken when its DISPOSECD2 is blank or was entered, as
-                ' with several rows.
-                Case 1
-                    If dt.Rows(0).Item("DISPOSECD2") & "" = String.Empty OrElse listDispose1.Exists(Function(drow) drow.DISPOSECD = dt.Rows(0).Item("DISPOSECD2") & "") Then
-                        mRet = New MST07_DISPOSE1Model
-                        Call set_getDpcHantei_Dispose1_row(mRet, dt.Rows(0))
-                        retList.Add(mRet)
-                    End If
-
                 Case Else
 
-                    ' With several rows, rows whose DISPOSECD2 matches an entered procedure take
-                    ' priority. Example: rows with DISPOSECD2 "A", "B" and blank, with "A"
-                    ' entered, give only the "A" row. Each match adds an entry, so a code entered
-                    ' twice yields two entries for the same row.
+                    ' With one or more rows, rows whose DISPOSECD2 matches an entered procedure take
+                    ' priority. Example: rows with DISPOSECD2 "A", "B" and blank, with "A" entered,
+                    ' give only the "A" row. Each match adds an entry, so a code entered twice
+                    ' yields two entries for the same row.
                     For Each row As DataRow In dt.Rows             'DISPOSECD2が設定されているデータがあればそれをセット
 
                         ' Appending "" turns DBNull into an empty string, so null and blank
@@ -201,13 +192,6 @@ Partial Public Class frmMain
                 Case 0
                     mRet.RtnValue = "0"
                     retList.Add(mRet)
-                Case 1
-                    If dt.Rows(0).Item("DISPOSECD2") & "" = String.Empty OrElse listDispose2.Exists(Function(drow) drow.DISPOSECD = dt.Rows(0).Item("DISPOSECD2") & "") Then
-                        mRet = New MST08_DISPOSE2Model
-                        Call set_getDpcHantei_Dispose2_row(mRet, dt.Rows(0))
-                        retList.Add(mRet)
-                    End If
-
                 Case Else
 
                     For Each row As DataRow In dt.Rows

@@ -97,23 +97,12 @@ Partial Public Class frmMain
                     ' "99" for no code given.
                     m06Ret.RtnValue = "97"
                     listRet.Add(m06Ret)
-                ' A single row is returned only when each filled OPE2 to OPE5 code equals the KCD
-                ' of some entry in listOpe; otherwise the list comes back empty, as in the
-                ' multi-row path.
-                Case 1 'データ取得
-                    m06Ret = New MST06_OPEModel
-                    Dim row As DataRow = Nothing
-                    row = dt06.Rows(0)
-                    If isOpeRowMatched(row, listOpe) Then
-                        set_getDpcHantei_Ope_row(m06Ret, row)
-                        listRet.Add(m06Ret)
-                    End If
-                ' With several candidate rules, tiers run from rules that fill all five procedure
-                ' slots down to rules that fill only OPE1. The first tier that yields any match is
-                ' returned, so a rule combining more procedures always outranks one combining
-                ' fewer. Within a tier, every slot from OPE2 up must equal the KCD of some entry
-                ' in listOpe. OPE1 is not compared here because wk_KCD is already passed to the
-                ' search as OPE1_KCD.
+                ' With one or more candidate rules, tiers run from rules that fill all five
+                ' procedure slots down to rules that fill only OPE1. The first tier that yields any
+                ' match is returned, so a rule combining more procedures always outranks one
+                ' combining fewer. Within a tier, every slot from OPE2 up must equal the KCD of some
+                ' entry in listOpe. OPE1 is not compared here because wk_KCD is already passed to
+                ' the search as OPE1_KCD.
                 Case Else  '複数データ取得時
                     '５種目から始める
                     For Each rowTmpBunrui As DataRow In dt06.Rows
@@ -249,18 +238,6 @@ Partial Public Class frmMain
         Catch ex As Exception
             Throw
         End Try
-    End Function
-    ''' <summary>
-    ''' OPE2～OPE5の設定済みコードがすべて手術一覧に含まれるか
-    ''' </summary>
-    Private Function isOpeRowMatched(ByVal row As DataRow, ByVal listOpe As List(Of MAINOpeModel)) As Boolean
-        For Each colName As String In New String() {"OPE2_KCD", "OPE3_KCD", "OPE4_KCD", "OPE5_KCD"}
-            Dim kcd As String = row(colName) & ""
-            If kcd <> String.Empty AndAlso Not listOpe.Exists(Function(item) item.KCD = kcd) Then
-                Return False
-            End If
-        Next
-        Return True
     End Function
     ''' <summary>
     ''' DPCコード・オペコード条件一致状況の設定
