@@ -271,22 +271,17 @@ Public Class frmSendMail
                 MsgUtility.showWarningMessage(Me, "メールが送信できませんでした。" & _
                                                   vbCrLf & "「ふくろうさん」のユーザー登録は当社ホームページの" & _
                                                   vbCrLf & "「お問い合わせフォーム」よりお願いします。", "メール未送信")
-                ' The message and client are released before returning.
-                message.Dispose()
-                client.Dispose()
                 Return False
             Catch ex2 As Exception
                 MsgUtility.showErrMessage(Me, "予期せぬエラーが発生しました" & _
                                         "(メール送信時エラー(send))" & _
                                         ControlChars.CrLf & ex2.ToString(), Me.Text & " " & System.Reflection.MethodInfo.GetCurrentMethod().Name)
+                Return False
+            Finally
+                'インスタント開放
                 message.Dispose()
                 client.Dispose()
-                Return False
             End Try
-
-            'インスタント開放
-            message.Dispose()
-            client.Dispose()
 
             Return True
 
