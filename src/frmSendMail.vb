@@ -259,7 +259,7 @@ Public Class frmSendMail
             client.Host = My.Settings.MailHost
             client.Port = My.Settings.MailPort
             client.DeliveryMethod = SmtpDeliveryMethod.Network
-            client.Credentials = New NetworkCredential("registration@mailhost.example", "YOUR_SMTP_PASSWORD")
+            client.Credentials = New NetworkCredential("registration@mailhost.example", My.Settings.MailPassword)
             'メール送信処理
             Try
                 ' Send blocks the UI thread until the server answers or the client times out.

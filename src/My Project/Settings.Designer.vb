@@ -1,6 +1,6 @@
 Namespace My
 
-    ' The program's settings (My Project/Settings.settings): the registration mail's SMTP server.
+    ' The program's settings (My Project/Settings.settings): the registration mail's SMTP server and password.
     ' DPCSearchNet.exe.config (applicationSettings) sets other values.
     Partial Friend NotInheritable Class MySettings
         Inherits Global.System.Configuration.ApplicationSettingsBase
@@ -26,6 +26,14 @@ Namespace My
         Public ReadOnly Property MailPort() As Integer
             Get
                 Return CType(Me("MailPort"), Integer)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("YOUR_SMTP_PASSWORD")>
+        Public ReadOnly Property MailPassword() As String
+            Get
+                Return CType(Me("MailPassword"), String)
             End Get
         End Property
     End Class
