@@ -1030,7 +1030,7 @@ Partial Public Class frmJyukeizu
 
                     Dim orginal As String = spdJyukeizu_Sheet1.Cells(ii, 5).Value
                     Dim target As String = Trim(txtShikkanName.Text)
-                    Dim replaceresult As String = orginal.Replace(target, "")
+                    Dim replaceresult As String = If(target = String.Empty, orginal, orginal.Replace(target, ""))
 
                     spdJyukeizu_Sheet1.Cells(ii, 5).Value = replaceresult
 

@@ -936,7 +936,7 @@ Partial Public Class frmJyukeizu
                     ' only the distinguishing part remains next to the tree.
                     Dim strName As String = CType(Me.spdJyukeizu_Sheet1.Cells(lngi, 5).Value, String)
                     Dim strShikkanName As String = Trim(Me.txtShikkanName.Text)
-                    Dim strReplace As String = strName.Replace(strShikkanName, "")
+                    Dim strReplace As String = If(strShikkanName = String.Empty, strName, strName.Replace(strShikkanName, ""))
                     Me.spdJyukeizu_Sheet1.Cells(lngi, 5).Value = strReplace
                 End If
 

@@ -978,7 +978,7 @@ Partial Public Class frmJyukeizu
                 If Me.spdJyukeizu_Sheet1.Cells(i, 5).Value <> String.Empty Then
                     Dim StrBikoHon As String = CType(Me.spdJyukeizu_Sheet1.Cells(i, 5).Value, String)
                     Dim StrBikoSisetu As String = Trim(Me.txtShikkanName.Text)
-                    Dim BikoSeikei As String = StrBikoHon.Replace(StrBikoSisetu, "")
+                    Dim BikoSeikei As String = If(StrBikoSisetu = String.Empty, StrBikoHon, StrBikoHon.Replace(StrBikoSisetu, ""))
                     Me.spdJyukeizu_Sheet1.Cells(i, 5).Value = BikoSeikei
 
 

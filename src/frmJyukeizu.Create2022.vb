@@ -957,9 +957,8 @@ Private Function createJyukeizu_2022() As Boolean
 
                     ' The trimmed disease name is removed wherever it occurs in the text, not only
                     ' at the start. Example: with the name "ABC", the text "ABC（重症）" becomes
-                    ' "（重症）". An empty txtShikkanName makes String.Replace throw
-                    ' ArgumentException, which the Catch rethrows.
-                    Dim dataStr As String = str4.Replace(strTrm, "")
+                    ' "（重症）". A blank name leaves the text as it is.
+                    Dim dataStr As String = If(strTrm = String.Empty, str4, str4.Replace(strTrm, ""))
                     spdJyukeizu_Sheet1.Cells(iLoop, 5).Value = dataStr
                 End If
                 ' 分岐項目名の改行

@@ -954,11 +954,10 @@ Partial Public Class frmJyukeizu
             For Me_Gyo As Integer = 0 To Me.spdJyukeizu_Sheet1.RowCount - 1
                 '傷病名から病態等分類名を除く
                 If Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, 5).Value <> String.Empty Then
-                    ' String.Replace throws on an empty search string. txtShikkanName must
-                    ' therefore hold non-blank text whenever column 5 has a name.
+                    ' A blank disease name leaves the text as it is.
                     Dim orgStr As String = Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, 5).Value
                     Dim repStr As String = Trim(Me.txtShikkanName.Text)
-                    Dim rep_Str As String = orgStr.Replace(repStr, "")
+                    Dim rep_Str As String = If(repStr = String.Empty, orgStr, orgStr.Replace(repStr, ""))
                     Me.spdJyukeizu_Sheet1.Cells(Me_Gyo, 5).Value = rep_Str
                 End If
                 '処置１の名称が分岐内容と同じなら横線

@@ -63,6 +63,27 @@ Public Class TreeTests
     End Sub
 
     <Fact>
+    Public Sub A_disease_with_a_blank_name_still_gets_its_whole_tree()
+        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & IO.Path.Combine(TestApp.MdbDir, "DPC2024.mdb"))
+            cn.Open()
+            Using cmd As New Mono.Data.Sqlite.SqliteCommand("UPDATE MST02_MDCBUNRUI SET MDCBUNRUINAME = ' ' WHERE MDCCD = '06' AND MDCBUNRUICD = '0200'", cn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+        Dim ageName As String = Nothing
+        Using frm = TestApp.OpenMain()
+            TestApp.TypeInto(frm, "spdIcd10", 0, 1, "K800")
+            TestApp.OnDialog(Of frmJyukeizu)(Sub(tree)
+                                                  ageName = CStr(tree.spdJyukeizu_Sheet1.Cells(0, 5).Value)
+                                                  tree.BtnClose.PerformClick()
+                                              End Sub)
+            TestApp.Raise(frm, "spdIcd10_ButtonClicked", New FarPoint.Win.Spread.EditorNotifyEventArgs(0, 6))
+        End Using
+        Assert.DoesNotContain(TestApp.Messages, Function(m) m.StartsWith("予期せぬエラー"))
+        Assert.Equal("サンプル疾患B", ageName)
+    End Sub
+
+    <Fact>
     Public Sub The_print_preview_shows_the_page_of_the_shown_tree()
         Dim page As Drawing.Bitmap = Nothing
         Using frm = TestApp.OpenMain()
