@@ -28,12 +28,7 @@ Public Class SearchTests
 
     <Fact>
     Public Sub An_operation_rule_that_also_needs_a_second_operation_is_not_chosen_without_it()
-        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & IO.Path.Combine(TestApp.MdbDir, "DPC2024.mdb"))
-            cn.Open()
-            Using cmd As New Mono.Data.Sqlite.SqliteCommand("UPDATE MST06_OPE SET OPE2_KCD = 'K7182' WHERE OPE1_KCD = 'K7181'", cn)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        TestApp.ExecuteOnMdb("DPC2024.mdb", "UPDATE MST06_OPE SET OPE2_KCD = 'K7182' WHERE OPE1_KCD = 'K7181'")
         Using frm = TestApp.OpenMain()
             TestApp.TypeInto(frm, "spdIcd10", 0, 1, "K359")
             TestApp.TypeInto(frm, "spdOpe", 0, 1, "K7181")

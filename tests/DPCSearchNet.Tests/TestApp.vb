@@ -31,6 +31,16 @@ Public Module TestApp
         End Using
     End Sub
 
+    ''' <summary>Runs one statement on a year file of the program folder, to change its master rows.</summary>
+    Public Sub ExecuteOnMdb(ByVal name As String, ByVal sql As String)
+        Using cn As New SqliteConnection("Data Source=" & Path.Combine(MdbDir, name))
+            cn.Open()
+            Using cmd As New SqliteCommand(sql, cn)
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+
     ''' <summary>A fresh program folder: the shipped MDB files, no DPCData.mdb yet, registration done.</summary>
     Public Sub Reset()
         Directory.CreateDirectory(MdbDir)

@@ -64,12 +64,7 @@ Public Class TreeTests
 
     <Fact>
     Public Sub A_disease_with_a_blank_name_still_gets_its_whole_tree()
-        Using cn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & IO.Path.Combine(TestApp.MdbDir, "DPC2024.mdb"))
-            cn.Open()
-            Using cmd As New Mono.Data.Sqlite.SqliteCommand("UPDATE MST02_MDCBUNRUI SET MDCBUNRUINAME = ' ' WHERE MDCCD = '06' AND MDCBUNRUICD = '0200'", cn)
-                cmd.ExecuteNonQuery()
-            End Using
-        End Using
+        TestApp.ExecuteOnMdb("DPC2024.mdb", "UPDATE MST02_MDCBUNRUI SET MDCBUNRUINAME = ' ' WHERE MDCCD = '06' AND MDCBUNRUICD = '0200'")
         Dim ageName As String = Nothing
         Using frm = TestApp.OpenMain()
             TestApp.TypeInto(frm, "spdIcd10", 0, 1, "K800")
